@@ -1390,6 +1390,9 @@ Partial Public Class CodeBox
         End If
     End Sub
     Private Sub picText_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picText.Paint
+        ' Mono paints at once when InitializeComponent sets the font, before Initialize has made
+        ' the styles; that paint is skipped.
+        If m_DefaultStyle Is Nothing Then Return
         DrawBufferLines(e.Graphics)
     End Sub
     Private Sub picLineNumbers_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picLineNumbers.Paint
@@ -1902,6 +1905,13 @@ Partial Public Class CodeBox
     ''' Returning True sends arrows, Tab and Enter to OnKeyDown instead of letting them move focus.
     ''' </summary>
     Protected Overloads Overrides Function IsInputKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
+        Return True
+    End Function
+    ''' <summary>
+    ''' Returning True sends every typed character to OnKeyPress, so Mono does not take a plain
+    ''' letter as a menu mnemonic.
+    ''' </summary>
+    Protected Overrides Function IsInputChar(ByVal charCode As Char) As Boolean
         Return True
     End Function
     Protected Overloads Overrides Sub OnKeyPress(ByVal e As System.Windows.Forms.KeyPressEventArgs)
@@ -2692,12 +2702,16 @@ Partial Public Class CodeBox
         m_Lines.Clear()
         Reset()
     End Sub
+    ''' <summary>
+    ''' Every line ends in CR LF on every platform, so the setter, which breaks lines at CR, reads
+    ''' the text back unchanged.
+    ''' </summary>
     Public Overloads Overrides Property Text() As String
         Get
             Dim i As Integer
             Dim s As New StringBuilder
             For i = 0 To m_Lines.Count - 1
-                s.AppendLine(m_Lines(i))
+                s.Append(m_Lines(i)).Append(vbCrLf)
             Next
             Return s.ToString
         End Get
@@ -2754,7 +2768,7 @@ Partial Public Class CodeBox
             Dim i As Integer
             Dim s As New StringBuilder
             For i = StartLine To EndLine
-                s.AppendLine(m_Lines(i))
+                s.Append(m_Lines(i)).Append(vbCrLf)
             Next
             Return s.ToString
         End Get
@@ -3461,6 +3475,62 @@ Partial Public Class CodeBox
 
         RefreshText(True)
     End Sub
+
+    ''' <summary>
+    ''' The range of whole lines from the start of StartLine to the end of EndLine. The selection
+    ''' is not changed; callers that want it selected assign it.
+    ''' </summary>
+    Private Function SelectLines(ByVal StartLine As Integer, ByVal EndLine As Integer) As TextRange
+        Dim Range As New TextRange
+        If IsValidRange(StartLine, EndLine) Then
+            Range.StartPos = New TextPosition(StartLine, 0)
+            Range.EndPos = New TextPosition(EndLine, m_Lines(EndLine).Length)
+        Else
+            Range.Clear()
+        End If
+        Return Range
+    End Function
+
+    ''' <summary>
+    ''' The word (letters, digits and underscores) at or just before Position. Any other
+    ''' character gives a range of that character alone, and a position past the text an invalid
+    ''' range.
+    ''' </summary>
+    Private Function SelectWord(ByVal Position As TextPosition) As TextRange
+        Dim Range As New TextRange
+        Dim Text As String, First As Integer, Last As Integer
+
+        Range.Clear()
+        If IsValidPos(Position) Then
+            Text = m_Lines(Position.Line)
+            First = Position.Column
+            If First >= Text.Length OrElse Not IsWordChar(Text.Chars(First)) Then
+                If First > 0 AndAlso IsWordChar(Text.Chars(First - 1)) Then
+                    First -= 1
+                ElseIf First < Text.Length Then
+                    Range.StartPos = New TextPosition(Position.Line, First)
+                    Range.EndPos = New TextPosition(Position.Line, First + 1)
+                    Return Range
+                Else
+                    Return Range
+                End If
+            End If
+            Last = First
+            Do While First > 0 AndAlso IsWordChar(Text.Chars(First - 1))
+                First -= 1
+            Loop
+            Do While Last < Text.Length AndAlso IsWordChar(Text.Chars(Last))
+                Last += 1
+            Loop
+            Range.StartPos = New TextPosition(Position.Line, First)
+            Range.EndPos = New TextPosition(Position.Line, Last)
+        End If
+        Return Range
+    End Function
+
+    Private Function IsWordChar(ByVal Ch As Char) As Boolean
+        Return Char.IsLetterOrDigit(Ch) Or Ch = "_"c
+    End Function
 #End Region
 
 

@@ -510,6 +510,47 @@ Partial Public Class CodeTable
         End If
 
     End Sub
+    ''' <summary>
+    ''' The cell's area inside its padding, and the end the text is anchored to. Text that fits is
+    ''' placed by its alignment; text that is too wide keeps the end that the ellipsis mode keeps
+    ''' in view (Right cuts the tail, Left cuts the head).
+    ''' </summary>
+    Private Function DrawTextConfig(ByRef g As Drawing.Graphics, _
+                                    ByVal Text As String, _
+                                    ByVal DrawFont As Drawing.Font, _
+                                    ByVal Align As ColumnAlign, _
+                                    ByVal Ellipsis As EllipsisMode, _
+                                    ByVal Style As TextStyle, _
+                                    ByVal DrawTop As Integer, _
+                                    ByVal DrawLeft As Integer, _
+                                    ByVal DrawWidth As Integer, _
+                                    ByVal DrawHeight As Integer, _
+                                    ByVal PadX As Integer, _
+                                    ByVal PadY As Integer) As TextConfig
+        Dim Config As New TextConfig
+        Dim TextWidth As Single
+        Dim Inner As Drawing.RectangleF
+
+        Inner = New Drawing.RectangleF(DrawLeft + PadX, DrawTop + PadY, DrawWidth - PadX * 2, DrawHeight - PadY * 2)
+        Config.Rect = Inner
+        Config.Direction = DirectionConfig.LeftToRight
+        Config.DrawText = (Text <> "" And Inner.Width > 0 And Inner.Height > 0)
+        If Not Config.DrawText Then Return Config
+
+        TextWidth = g.MeasureString(Text, DrawFont, CodeTable.MEASURE_MAX, Me.m_TextFormat).Width
+        If TextWidth > Inner.Width Then
+            If Ellipsis = EllipsisMode.Left Then Config.Direction = DirectionConfig.RightToLeft
+        Else
+            Select Case Align
+                Case ColumnAlign.Right
+                    Config.Direction = DirectionConfig.RightToLeft
+                Case ColumnAlign.Center
+                    Config.Rect = New Drawing.RectangleF(Inner.Left + (Inner.Width - TextWidth) / 2, Inner.Top, TextWidth + 1, Inner.Height)
+            End Select
+        End If
+        Return Config
+    End Function
+
     Private Sub DrawTextKeyword(ByRef g As Drawing.Graphics, _
                                 ByRef Text As String, _
                                 ByVal DrawFont As Drawing.Font, _

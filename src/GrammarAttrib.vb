@@ -37,3 +37,33 @@ Class GrammarAttribAssignList : Inherits ArrayList
 		Loop
 	End Function
 End Class
+
+Class GrammarAttribList : Inherits ArrayList
+	Default Public Overloads Property Item(ByVal Index As Integer) As GrammarAttrib
+		Get
+			Return CType(MyBase.Item(Index), GrammarAttrib)
+		End Get
+		Set(ByVal Value As GrammarAttrib)
+			MyBase.Item(Index) = Value
+		End Set
+	End Property
+
+	Public Overloads Function Add(ByVal Item As GrammarAttrib) As Integer
+		Return MyBase.Add(Item)
+	End Function
+End Class
+
+Class GrammarValueList : Inherits ArrayList
+	Default Public Overloads Property Item(ByVal Index As Integer) As String
+		Get
+			Return CType(MyBase.Item(Index), String)
+		End Get
+		Set(ByVal Value As String)
+			MyBase.Item(Index) = Value
+		End Set
+	End Property
+
+	Public Overloads Function Add(ByVal Item As String) As Integer
+		Return MyBase.Add(Item)
+	End Function
+End Class

@@ -634,6 +634,40 @@ End Class
 
 #Region "Other Classes"
 ''' <summary>
+''' How a cell's width or height is measured: from its contents, as a share of the room left, or in
+''' fixed pixels.
+''' </summary>
+Public Enum MeasureScale
+    AutoSize
+    Percent
+    Fixed
+End Enum
+
+''' <summary>
+''' Stretch is another name for Fill: the child takes the cell's whole height.
+''' </summary>
+Public Enum AlignVertical
+    Top
+    Middle
+    Bottom
+    Fill
+    Stretch = Fill
+    Manual
+End Enum
+
+''' <summary>
+''' Stretch is another name for Fill: the child takes the cell's whole width.
+''' </summary>
+Public Enum AlignHorizontal
+    Left
+    Center
+    Right
+    Fill
+    Stretch = Fill
+    Manual
+End Enum
+
+''' <summary>
 ''' Per-axis sizing settings for one cell. New instances start as AutoSize, with a minimum of 0 and
 ''' not resizable.
 ''' </summary>

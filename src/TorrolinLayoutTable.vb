@@ -690,6 +690,18 @@ Public Class TorrolinLayoutTable
         End If
     End Sub
 
+    ''' <summary>
+    ''' Mono scales the cells for the form's font after the table has placed them, which leaves
+    ''' them too large; the layout that follows puts them back on the grid.
+    ''' </summary>
+    Private Sub LayoutTable_Layout(ByVal sender As Object, ByVal e As System.Windows.Forms.LayoutEventArgs) Handles Me.Layout
+        If Me.m_Working = 0 Then
+            Me.m_Working += 1
+            ComputeLayout()
+            Me.m_Working -= 1
+        End If
+    End Sub
+
     Private Sub LayoutTable_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Call DrawLines(e.Graphics)
     End Sub

@@ -23,6 +23,10 @@ Public Class WindowGroupInfo
 
 #Region "IUpdateForm Implementation"
 
+    Sub UpdateWindowTitle() Implements IUpdateForm.UpdateWindowTitle
+        Text = "Group Information"
+    End Sub
+
     Sub RefreshControls() Implements IUpdateForm.RefreshControls
 
     End Sub

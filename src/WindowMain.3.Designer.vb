@@ -52,4 +52,59 @@ Partial Class WindowMain
     Friend WithEvents tsbTestParseAll As System.Windows.Forms.ToolStripButton
     Friend WithEvents tsbTestStep As System.Windows.Forms.ToolStripButton
     Friend WithEvents tsbTestPause As System.Windows.Forms.ToolStripButton
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents menuFileNewWizard As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuEditUndo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuEditRedo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuEditCut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuEditCopy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSearch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuProject As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuProjectAnalyzeGrammar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuProjectCreateLALR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuProjectCreateDFA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuProjectSaveTables As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuProjectSkeletonProgram As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuProjectReset As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuTestSaveAs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWindowPredefined As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWindowSep1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuWindowCascade As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHelpLinkACM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHelpLinkUnicode As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHelpLinkSep As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuHelpLinkSacState As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbEditUndo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbEditRedo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbFileNewWizard As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbTestAbort As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsTestSep1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbTestOptions As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbTestTrim As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsTestSep2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbTestExportTree As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBookmarks As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbBookmarkToggle As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbBookmarkPrevious As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbBookmarkNext As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbBookmarkClear As System.Windows.Forms.ToolStripButton
+    Friend WithEvents imglstStateIcons As System.Windows.Forms.ImageList
+    Friend WithEvents MainPrintDialog As System.Windows.Forms.PrintDialog
+    Friend WithEvents ltStateWizard As TorrolinLayoutTable
+    Friend WithEvents cellStatus As TorrolinLayoutCell
+    Friend WithEvents lblStatus As System.Windows.Forms.Label
+    Friend WithEvents cellTitle As TorrolinLayoutCell
+    Friend WithEvents lblStateTitle As System.Windows.Forms.Label
+    Friend WithEvents TorrolinLayoutCell3 As TorrolinLayoutCell
+    Friend WithEvents picStateIcon As System.Windows.Forms.PictureBox
+    Friend WithEvents cellDescription As TorrolinLayoutCell
+    Friend WithEvents lblStateDescription As System.Windows.Forms.Label
+    Friend WithEvents cellContinue As TorrolinLayoutCell
+    Friend WithEvents btnContinue As System.Windows.Forms.Button
 End Class

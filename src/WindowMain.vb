@@ -66,4 +66,43 @@ Partial Public Class WindowMain
             IIf(BuilderUI.GrammarModified, " (Modified)", "")
     End Sub
 
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    ''' <summary>
+    ''' Brings menus and buttons up to date with the build state.
+    ''' </summary>
+    Public Sub RefreshControls() Implements BuilderUI.IUpdateForm.RefreshControls
+        ShowBuildState()
+    End Sub
+
+    ''' <summary>
+    ''' The main window shows no table itself; the state panel follows the build.
+    ''' </summary>
+    Public Sub UpdateData() Implements BuilderUI.IUpdateForm.UpdateData
+        ShowBuildState()
+    End Sub
+
+    ''' <summary>
+    ''' The state panel: the title, description and icon of the current build state.
+    ''' </summary>
+    Private Sub ShowBuildState()
+        lblStateTitle.Text = BuilderApp.StateTitle(BuilderApp.State)
+        lblStateDescription.Text = BuilderApp.StateDescription(BuilderApp.State)
+        picStateIcon.Image = imglstStateIcons.Images(BuilderApp.StateIconKey(BuilderApp.State))
+        lblStatus.Text = ""
+    End Sub
+
+    Private Sub WindowMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        BuilderUI.frmMain = Me
+        BuilderUI.frmGrammar = New WindowGrammar
+        BuilderUI.frmGrammar.MdiParent = Me
+        BuilderUI.frmGrammar.Show()
+        BuilderUI.frmGrammar.WindowState = FormWindowState.Maximized
+
+        UpdateWindowTitle()
+        RefreshControls()
+    End Sub
+
 End Class

@@ -1,0 +1,100 @@
+Option Compare Text
+
+''' <summary>
+''' The application's name and version, and the build steps that the state panel drives.
+''' </summary>
+Module BuilderApp
+
+    Public Function AppName() As String
+        Return My.Application.Info.Title
+    End Function
+
+    Public Function AppVersion() As String
+        With My.Application.Info.Version
+            Return .Major & "." & .Minor & "." & .Build
+        End With
+    End Function
+
+    Public Function AppNameVersionTitle() As String
+        Return AppName() & " " & AppVersion()
+    End Function
+
+    ''' <summary>
+    ''' The build's progress, shown by the state panel. Each step's outcome is a state; Next runs the
+    ''' step that follows it.
+    ''' </summary>
+    Public Enum BuildState
+        Start
+        GrammarWorking
+        GrammarReady
+        GrammarWarning
+        GrammarError
+        LALRWorking
+        LALRReady
+        LALRWarning
+        LALRError
+        DFAWorking
+        DFAReady
+        DFAWarning
+        DFAError
+        Complete
+        TablesSaved
+    End Enum
+
+    Public State As BuildState = BuildState.Start
+
+    ''' <summary>
+    ''' The key of the state's image in WindowMain's imglstStateIcons.
+    ''' </summary>
+    Public Function StateIconKey(ByVal Value As BuildState) As String
+        Select Case Value
+            Case BuildState.Start, BuildState.GrammarReady : Return "Grammar Ready"
+            Case BuildState.GrammarWorking : Return "Grammar Working"
+            Case BuildState.GrammarWarning : Return "Grammar Warning"
+            Case BuildState.GrammarError : Return "Grammar Error"
+            Case BuildState.LALRWorking : Return "LALR Working"
+            Case BuildState.LALRReady : Return "LALR Ready"
+            Case BuildState.LALRWarning : Return "LALR Warning"
+            Case BuildState.LALRError : Return "LALR Error"
+            Case BuildState.DFAWorking : Return "DFA Working"
+            Case BuildState.DFAReady : Return "DFA Ready"
+            Case BuildState.DFAWarning : Return "DFA Warning"
+            Case BuildState.DFAError : Return "DFA Error"
+            Case BuildState.Complete : Return "Complete"
+            Case Else : Return "CGT Saved"
+        End Select
+    End Function
+
+    Public Function StateTitle(ByVal Value As BuildState) As String
+        Select Case Value
+            Case BuildState.Start : Return "Analyze the Grammar"
+            Case BuildState.GrammarWorking : Return "Analyzing the Grammar"
+            Case BuildState.GrammarReady : Return "Grammar Analyzed"
+            Case BuildState.GrammarWarning : Return "Grammar Analyzed with Warnings"
+            Case BuildState.GrammarError : Return "Grammar Errors"
+            Case BuildState.LALRWorking : Return "Creating the LALR Tables"
+            Case BuildState.LALRReady : Return "LALR Tables Created"
+            Case BuildState.LALRWarning : Return "LALR Tables Created with Warnings"
+            Case BuildState.LALRError : Return "LALR Conflicts"
+            Case BuildState.DFAWorking : Return "Creating the DFA Tables"
+            Case BuildState.DFAReady : Return "DFA Tables Created"
+            Case BuildState.DFAWarning : Return "DFA Tables Created with Warnings"
+            Case BuildState.DFAError : Return "DFA Errors"
+            Case BuildState.Complete : Return "Complete"
+            Case Else : Return "Tables Saved"
+        End Select
+    End Function
+
+    Public Function StateDescription(ByVal Value As BuildState) As String
+        Select Case Value
+            Case BuildState.Start : Return "Click Next to read and check the grammar."
+            Case BuildState.GrammarWorking, BuildState.LALRWorking, BuildState.DFAWorking : Return "Please wait."
+            Case BuildState.GrammarReady, BuildState.GrammarWarning : Return "Click Next to create the LALR parse tables."
+            Case BuildState.LALRReady, BuildState.LALRWarning : Return "Click Next to create the DFA lexer tables."
+            Case BuildState.DFAReady, BuildState.DFAWarning, BuildState.Complete : Return "Click Next to save the tables."
+            Case BuildState.TablesSaved : Return "The tables were saved."
+            Case Else : Return "See the log for the errors, mend the grammar and click Next to try again."
+        End Select
+    End Function
+
+End Module
