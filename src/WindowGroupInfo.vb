@@ -123,7 +123,7 @@ Public Class WindowGroupInfo
             Dim groupBuild As GroupBuild = BuildTables.Group(GroupIndex)
             ' The keys match the row labels written in LoadProperties, so renaming "Start", "End"
             ' or "Container" there stops that row from opening its symbol. Other rows do nothing.
-            Select Case UCase(tblProperties.Rows(RowIndex)(0))
+            Select Case UCase(tblProperties.Rows(RowIndex, 0))
                 Case "START" : BuilderUI.ShowSymbolInfo(groupBuild.Start.TableIndex)
                 Case "END" : BuilderUI.ShowSymbolInfo(groupBuild.End.TableIndex)
                 Case "CONTAINER" : BuilderUI.ShowSymbolInfo(groupBuild.Container.TableIndex)
