@@ -97,4 +97,16 @@ Module BuilderApp
         End Select
     End Function
 
+    ''' <summary>
+    ''' Drops the built tables and sends the state panel back to its first step. An edit of the grammar
+    ''' keeps the log, so the messages stay in view while the grammar is mended.
+    ''' </summary>
+    Public Sub ResetBuild(Optional ByVal KeepLog As Boolean = False)
+        Dim Kept As New List(Of LogEntry)(BuildTables.Log)
+        BuildTables.Clear()
+        If KeepLog Then BuildTables.Log.AddRange(Kept)
+        State = BuildState.Start
+        BuilderUI.UpdateAllForms()
+    End Sub
+
 End Module

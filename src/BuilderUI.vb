@@ -23,4 +23,15 @@ Module BuilderUI
     Public frmMain As WindowMain
     Public frmGrammar As WindowGrammar
 
+    ''' <summary>
+    ''' Refills the main window and every open window that shows the grammar or its tables.
+    ''' </summary>
+    Public Sub UpdateAllForms()
+        If frmMain Is Nothing Then Return
+        frmMain.UpdateData()
+        For Each Child As Form In frmMain.MdiChildren
+            If TypeOf Child Is IUpdateForm Then CType(Child, IUpdateForm).UpdateData()
+        Next
+    End Sub
+
 End Module

@@ -61,13 +61,15 @@ Public Class WindowGrammar
     End Sub
 
     ''' <summary>
-    ''' CodeBox raises this before every edit, from the keyboard or a method.
+    ''' CodeBox raises this before every edit, from the keyboard or a method. The tables built from
+    ''' the old text are dropped.
     ''' </summary>
     Private Sub txtGrammar_EditByUser(ByVal e As CodeBox.EditEventArgs) Handles txtGrammar.EditByUser
         If Not GrammarModified Then
             GrammarModified = True
             frmMain.UpdateWindowTitle()
         End If
+        If BuilderApp.State <> BuilderApp.BuildState.Start Then BuilderApp.ResetBuild(True)
     End Sub
 
     ''' <summary>
