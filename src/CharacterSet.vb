@@ -63,6 +63,10 @@ Public Class CharacterSet
     ''' </summary>
     Public Sub AddRange(ByVal First As Integer, ByVal Last As Integer)
         If Last < First Then Return
+        If m_Ranges.Count = 0 OrElse m_Ranges(m_Ranges.Count - 1).Last < First - 1 Then
+            m_Ranges.Add(New CharRange(First, Last))
+            Return
+        End If
         Dim Index As Integer = 0
         Do While Index < m_Ranges.Count AndAlso m_Ranges(Index).Last < First - 1
             Index += 1
