@@ -1,0 +1,182 @@
+Option Compare Text
+
+''' <summary>
+''' The DFA step (J18) and its window, on tables that a small fixture fills as Analyze would.
+''' </summary>
+Public Class DFATests
+
+    Private Shared Function Chars(ByVal Text As String) As RegExpNode
+        Return New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = New CharacterSet(Text)}
+    End Function
+
+    Private Shared Function Node(ByVal Kind As RegExpKind, ByVal Quantifier As String, ByVal ParamArray Children() As RegExpNode) As RegExpNode
+        Dim Result As New RegExpNode With {.Kind = Kind, .Quantifier = Quantifier}
+        Result.Children.AddRange(Children)
+        Return Result
+    End Function
+
+    Private Shared Function Literal(ByVal Text As String) As RegExpNode
+        Return Node(RegExpKind.Sequence, "", Text.Select(Function(Ch) Chars(Ch)).ToArray())
+    End Function
+
+    Private Shared Function Terminal(ByVal Name As String, ByVal Type As SymbolType, ByVal Expression As RegExpNode) As SymbolBuild
+        Dim Symbol As New SymbolBuild(Name, Type) With {.TableIndex = BuildTables.Symbol.Count, .Expression = Expression}
+        BuildTables.Symbol.Add(Symbol)
+        Return Symbol
+    End Function
+
+    ''' <summary>
+    ''' Empty tables as a successful Analyze leaves them: EOF and Error, then the given terminals.
+    ''' </summary>
+    Private Shared Sub Analyzed(ByVal CaseSensitive As Boolean)
+        BuildTables.Clear()
+        BuildTables.CaseSensitive = CaseSensitive
+        BuilderApp.State = BuilderApp.BuildState.GrammarReady
+        Terminal("EOF", SymbolType.EndOfFile, Nothing)
+        Terminal("Error", SymbolType.Error, Nothing)
+    End Sub
+
+    Private Shared ReadOnly Letter As New CharacterSet("abcdefghijklmnopqrstuvwxyzABCDEFGHIJKLMNOPQRSTUVWXYZ")
+    Private Shared ReadOnly Digit As New CharacterSet(AscW("0"), AscW("9"))
+
+    Private Shared Function Identifier() As RegExpNode
+        Return Node(RegExpKind.Sequence, "", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Letter},
+                    Node(RegExpKind.Kleene, "*", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Letter.Union(Digit)}))
+    End Function
+
+    ''' <summary>
+    ''' The terminal the DFA accepts after reading all of Text, or "" when it stops before the end
+    ''' or ends in a state that accepts nothing.
+    ''' </summary>
+    Private Shared Function Accepts(ByVal Text As String) As String
+        Dim State As DFAStateBuild = BuildTables.DFA(BuildTables.InitialDFAState)
+        For Each Ch As Char In Text
+            Dim Edge As DFAEdgeBuild = State.Edges.FirstOrDefault(Function(Item) Item.Chars.Contains(AscW(Ch)))
+            If Edge Is Nothing Then Return ""
+            State = BuildTables.DFA(Edge.Target)
+        Next
+        Return If(State.Accept Is Nothing, "", State.Accept.Name)
+    End Function
+
+    Private Shared Function DFAErrors() As List(Of LogEntry)
+        Return BuildTables.Log.Where(Function(Entry) Entry.Section = "DFA" And Entry.Severity = LogSeverity.Error).ToList()
+    End Function
+
+    <Fact>
+    Public Sub CreateTablesTokenizesTheExpressionGrammar()
+        Analyzed(True)
+        Terminal("Whitespace", SymbolType.Noise, Node(RegExpKind.Kleene, "+", Chars(" " & vbTab)))
+        Terminal("Identifier", SymbolType.Content, Identifier())
+        Terminal("Number", SymbolType.Content, Node(RegExpKind.Kleene, "+", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Digit}))
+        For Each Text As String In {"if", "then", "+", "*", "(", ")", "=", "=="}
+            Terminal(Text, SymbolType.Content, Literal(Text))
+        Next
+        Dim Comment As SymbolBuild = Terminal("Comment", SymbolType.Noise, Nothing)
+        Terminal("Comment Start", SymbolType.GroupStart, Literal("/*"))
+        Terminal("Comment End", SymbolType.GroupEnd, Literal("*/"))
+        Terminal("Expr", SymbolType.Nonterminal, Nothing)
+
+        Assert.True(DFABuild.CreateTables())
+        Assert.Equal(BuilderApp.BuildState.DFAReady, BuilderApp.State)
+        Assert.Empty(DFAErrors())
+        Dim Read As String() = {"if", "iff", "i", "x1", "then", "42", "  ", "=", "==", "*", "/*", "*/", "/", "1a", "=+"}
+        Assert.Equal({"if", "Identifier", "Identifier", "Identifier", "then", "Number", "Whitespace", "=", "==", "*", "Comment Start", "Comment End", "", "", ""}, Read.Select(Function(Text) Accepts(Text)).ToArray())
+
+        For Each State As DFAStateBuild In BuildTables.DFA
+            Dim Seen As New CharacterSet
+            For Each Edge As DFAEdgeBuild In State.Edges
+                Assert.True(Edge.Chars.IsEqual(BuildTables.DFACharSet(Edge.CharSetIndex)))
+                Assert.True(Seen.Intersect(Edge.Chars).IsEmpty())
+                Seen = Seen.Union(Edge.Chars)
+            Next
+            Assert.Equal(State.Edges.Select(Function(Edge) Edge.Target).Distinct().Count(), State.Edges.Count)
+        Next
+
+        BuildTables.LALR.Add(New LRStateBuild)
+        Assert.True(DFABuild.CreateTables())
+        Assert.Equal(BuilderApp.BuildState.Complete, BuilderApp.State)
+        Assert.Single(BuildTables.Log.Where(Function(Entry) Entry.Section = "DFA"))
+
+        BuilderApp.ResetBuild()
+        Assert.Empty(BuildTables.DFA)
+        Assert.Empty(BuildTables.DFACharSet)
+    End Sub
+
+    <Fact>
+    Public Sub CaseInsensitiveLettersMatchBothCasesAndKeywordsWin()
+        For Each Sensitive As Boolean In {False, True}
+            Analyzed(Sensitive)
+            Terminal("Identifier", SymbolType.Content, Identifier())
+            Terminal("if", SymbolType.Content, Literal("if"))
+            Terminal("Hex", SymbolType.Content, Node(RegExpKind.Sequence, "", Chars("#"), Node(RegExpKind.Kleene, "+", Chars("abc"))))
+            Assert.True(DFABuild.CreateTables())
+            Dim Read As String() = {"if", "IF", "If", "iF", "ifx", "#abc", "#ABC", "#aBc"}
+            Dim Expected As String() = If(Sensitive,
+                {"if", "Identifier", "Identifier", "Identifier", "Identifier", "Hex", "", ""},
+                {"if", "if", "if", "if", "Identifier", "Hex", "Hex", "Hex"})
+            Assert.Equal(Expected, Read.Select(Function(Text) Accepts(Text)).ToArray())
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub TwoTerminalsAcceptingTheSameTextAreAConflict()
+        Analyzed(True)
+        Terminal("Number", SymbolType.Content, Node(RegExpKind.Kleene, "+", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Digit}))
+        Terminal("Integer", SymbolType.Content, Node(RegExpKind.Alternation, "", Chars("0"), Node(RegExpKind.Sequence, "", Chars("123456789"), Node(RegExpKind.Kleene, "*", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Digit}))))
+        Terminal("Zero", SymbolType.Content, Literal("00"))
+        BuildTables.LALR.Add(New LRStateBuild)
+
+        Assert.False(DFABuild.CreateTables())
+        Assert.Equal(BuilderApp.BuildState.DFAError, BuilderApp.State)
+        Dim Conflict As LogEntry = Assert.Single(DFAErrors())
+        Assert.Equal("Accept conflict", Conflict.Title)
+        Assert.Contains("Number", Conflict.Description)
+        Assert.Contains("Integer", Conflict.Description)
+        Assert.Equal({"Number", "Number", "Zero", "Number"}, {"7", "0", "00", "007"}.Select(Function(Text) Accepts(Text)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub EmptyAcceptingTerminalOrNoAnalysisIsAnError()
+        Analyzed(True)
+        Terminal("Letters", SymbolType.Content, Node(RegExpKind.Kleene, "*", Chars("ab")))
+        Terminal("Sign", SymbolType.Content, Node(RegExpKind.Sequence, "", Node(RegExpKind.Kleene, "?", Chars("-")), Node(RegExpKind.Kleene, "+", Chars("1"))))
+
+        Assert.False(DFABuild.CreateTables())
+        Assert.Equal(BuilderApp.BuildState.DFAError, BuilderApp.State)
+        Dim Empty As LogEntry = Assert.Single(DFAErrors())
+        Assert.Contains("Letters", Empty.Description)
+        Assert.Equal("", Accepts("a"))
+        Assert.Equal("Sign", Accepts("-11"))
+        Assert.Null(BuildTables.DFA(BuildTables.InitialDFAState).Accept)
+
+        For Each Before As BuilderApp.BuildState In {BuilderApp.BuildState.Start, BuilderApp.BuildState.GrammarError}
+            BuilderApp.State = Before
+            Assert.False(DFABuild.CreateTables())
+            Assert.Equal(Before, BuilderApp.State)
+            Assert.Equal("Grammar not analyzed", Assert.Single(DFAErrors()).Title)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub WindowShowsEachStateWithItsEdges()
+        Analyzed(True)
+        Terminal("Number", SymbolType.Content, Node(RegExpKind.Kleene, "+", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Digit}))
+        Terminal("==", SymbolType.Content, Literal("=="))
+        DFABuild.CreateTables()
+
+        Dim Window As New WindowDFA
+        Window.Show()
+        Try
+            Dim Rows = Window.tblStates.Rows
+            Dim Shown As String() = Enumerable.Range(0, Rows.Count).Select(Function(Row) String.Join("|", Rows.Item(Row).ToArray())).ToArray()
+            Assert.Equal({"0||0..9|1", "||=|2", "1|Number|0..9|1", "2||=|3", "3|'=='||"}, Shown)
+            Assert.Equal(2, Rows.Item(2).Tag)
+            Assert.Equal(3, Rows.Item(4).Tag)
+            Assert.Null(Rows.Item(0).Tag)
+            Assert.StartsWith("DFA States: 4", Window.lblHeader.Text)
+        Finally
+            Window.Close()
+        End Try
+    End Sub
+
+End Class
