@@ -98,6 +98,24 @@ Module BuilderApp
     End Function
 
     ''' <summary>
+    ''' The Analyze step: reads and checks the grammar text into the cleared BuildTables, logging its
+    ''' errors and warnings, and sets State to GrammarReady, GrammarWarning or GrammarError. True
+    ''' when the grammar has no error.
+    ''' </summary>
+    Public Function AnalyzeGrammar(ByVal GrammarText As String) As Boolean
+        BuildTables.Clear()
+        Call New GrammarAnalyzer().Analyze(GrammarText)
+        If BuildTables.LogCount(LogSeverity.Error) > 0 Then
+            State = BuildState.GrammarError
+        ElseIf BuildTables.LogCount(LogSeverity.Warning) > 0 Then
+            State = BuildState.GrammarWarning
+        Else
+            State = BuildState.GrammarReady
+        End If
+        Return State <> BuildState.GrammarError
+    End Function
+
+    ''' <summary>
     ''' Drops the built tables and sends the state panel back to its first step. An edit of the grammar
     ''' keeps the log, so the messages stay in view while the grammar is mended.
     ''' </summary>

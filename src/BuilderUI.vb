@@ -22,6 +22,14 @@ Module BuilderUI
 
     Public frmMain As WindowMain
     Public frmGrammar As WindowGrammar
+    Public frmProperties As WindowProperties
+    Public frmCharSets As WindowCharSets
+    Public frmSymbols As WindowSymbols
+    Public frmProductions As WindowProductions
+    Public frmLog As WindowLog
+    Public frmPredefinedSets As WindowPredefinedSets
+    Public frmSymbolInfo As WindowSymbolInfo
+    Public frmGroupInfo As WindowGroupInfo
 
     ''' <summary>
     ''' Refills the main window and every open window that shows the grammar or its tables.
@@ -32,6 +40,49 @@ Module BuilderUI
         For Each Child As Form In frmMain.MdiChildren
             If TypeOf Child Is IUpdateForm Then CType(Child, IUpdateForm).UpdateData()
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Opens a tool window: creates it when it is not open (or was closed) as an MDI child of the
+    ''' main window, fills it from the tables and brings it to the front.
+    ''' </summary>
+    Public Function ShowWindow(Of T As {Form, IUpdateForm, New})(ByRef Window As T) As T
+        If Window Is Nothing OrElse Window.IsDisposed Then Window = New T
+        If Window.MdiParent Is Nothing Then Window.MdiParent = frmMain
+        Window.Show()
+        Window.UpdateData()
+        Window.BringToFront()
+        Window.Activate()
+        Return Window
+    End Function
+
+    ''' <summary>
+    ''' Shows the grammar editor (hidden when the user closed it) in front.
+    ''' </summary>
+    Public Sub ShowGrammar()
+        frmGrammar.Show()
+        frmGrammar.BringToFront()
+        frmGrammar.Activate()
+    End Sub
+
+    ''' <summary>
+    ''' Opens the symbol information window on BuildTables.Symbol(TableIndex).
+    ''' </summary>
+    Public Sub ShowSymbolInfo(ByVal TableIndex As Integer)
+        If TableIndex < 0 Or TableIndex >= BuildTables.Symbol.Count Then Return
+        If frmSymbolInfo Is Nothing OrElse frmSymbolInfo.IsDisposed Then frmSymbolInfo = New WindowSymbolInfo
+        frmSymbolInfo.SymbolIndex = TableIndex
+        ShowWindow(frmSymbolInfo)
+    End Sub
+
+    ''' <summary>
+    ''' Opens the group information window on BuildTables.Group(TableIndex).
+    ''' </summary>
+    Public Sub ShowGroupInfo(ByVal TableIndex As Integer)
+        If TableIndex < 0 Or TableIndex >= BuildTables.Group.Count Then Return
+        If frmGroupInfo Is Nothing OrElse frmGroupInfo.IsDisposed Then frmGroupInfo = New WindowGroupInfo
+        frmGroupInfo.GroupIndex = TableIndex
+        ShowWindow(frmGroupInfo)
     End Sub
 
 End Module

@@ -134,6 +134,10 @@ Public Class WindowGroupInfo
         End Try
     End Sub
 
+    Private Sub tblNesting_RowDoubleClicked(ByVal e As System.Windows.Forms.MouseEventArgs, ByVal RowIndex As Integer, ByVal ColumnIndex As Integer) Handles tblNesting.RowDoubleClicked
+        If RowIndex < tblNesting.Rows.Count Then BuilderUI.ShowGroupInfo(CType(tblNesting.Rows.Item(RowIndex).Tag, GroupBuild).TableIndex)
+    End Sub
+
 #End Region
 
 End Class

@@ -1,0 +1,72 @@
+Option Compare Text
+
+''' <summary>
+''' The Project menu's build steps, the state panel's Next button and the Window menu's table
+''' windows.
+''' </summary>
+Partial Public Class WindowMain
+
+#Region "Build"
+
+    ''' <summary>
+    ''' Analyzes the editor's grammar, refills every window, and opens the log when it has errors
+    ''' or warnings.
+    ''' </summary>
+    Private Sub RunAnalyze()
+        BuilderApp.AnalyzeGrammar(BuilderUI.frmGrammar.txtGrammar.Text)
+        BuilderUI.UpdateAllForms()
+        If BuilderApp.State <> BuilderApp.BuildState.GrammarReady Then BuilderUI.ShowWindow(BuilderUI.frmLog)
+    End Sub
+
+    Private Sub menuProjectAnalyzeGrammar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuProjectAnalyzeGrammar.Click
+        RunAnalyze()
+    End Sub
+
+    Private Sub menuProjectReset_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuProjectReset.Click
+        BuilderApp.ResetBuild()
+    End Sub
+
+    ''' <summary>
+    ''' The state panel's Next: runs the step that the current state offers.
+    ''' </summary>
+    Private Sub btnContinue_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnContinue.Click
+        Select Case BuilderApp.State
+            Case BuilderApp.BuildState.Start, BuilderApp.BuildState.GrammarError : RunAnalyze()
+        End Select
+    End Sub
+
+#End Region
+
+#Region "Windows"
+
+    Private Sub menuWindowGrammar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowGrammar.Click, tsbShowGrammar.Click
+        BuilderUI.ShowGrammar()
+    End Sub
+
+    Private Sub menuWindowParameters_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowParameters.Click, tsbShowParameter.Click
+        BuilderUI.ShowWindow(BuilderUI.frmProperties)
+    End Sub
+
+    Private Sub menuWindowCharSets_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowCharSets.Click, tsbShowCharSets.Click
+        BuilderUI.ShowWindow(BuilderUI.frmCharSets)
+    End Sub
+
+    Private Sub menuWindowSymbols_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowSymbols.Click, tsbShowSymbols.Click
+        BuilderUI.ShowWindow(BuilderUI.frmSymbols)
+    End Sub
+
+    Private Sub menuWindowRules_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowRules.Click, tsbShowRules.Click
+        BuilderUI.ShowWindow(BuilderUI.frmProductions)
+    End Sub
+
+    Private Sub menuWindowLog_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowLog.Click, tsbShowLog.Click
+        BuilderUI.ShowWindow(BuilderUI.frmLog)
+    End Sub
+
+    Private Sub menuWindowPredefined_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowPredefined.Click
+        BuilderUI.ShowWindow(BuilderUI.frmPredefinedSets)
+    End Sub
+
+#End Region
+
+End Class

@@ -1,0 +1,181 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class WindowProperties
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.ltMain = New TorrolinLayoutTable()
+        Me.cellHeader = New TorrolinLayoutCell()
+        Me.lblHeader = New System.Windows.Forms.Label()
+        Me.cellTable = New TorrolinLayoutCell()
+        Me.tblProperties = New CodeTable()
+        Me.colName = New CodeTable.Column()
+        Me.colValue = New CodeTable.Column()
+        Me.ltMain.SuspendLayout()
+        Me.cellHeader.SuspendLayout()
+        Me.cellTable.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'ltMain
+        '
+        Me.ltMain.AccessibleRole = System.Windows.Forms.AccessibleRole.Pane
+        Me.ltMain.BackColor = System.Drawing.SystemColors.Control
+        Me.ltMain.ColumnCount = 1
+        Me.ltMain.ColumnSpacing = 8
+        Me.ltMain.Controls.Add(Me.cellHeader)
+        Me.ltMain.Controls.Add(Me.cellTable)
+        Me.ltMain.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ltMain.MinHeight = 32
+        Me.ltMain.MinWidth = 32
+        Me.ltMain.Name = "ltMain"
+        Me.ltMain.Padding = New System.Windows.Forms.Padding(8)
+        Me.ltMain.ResizeIncrement = 8
+        Me.ltMain.ResizeLightColor = System.Drawing.SystemColors.ControlLightLight
+        Me.ltMain.ResizeLines = True
+        Me.ltMain.ResizeShadowColor = System.Drawing.SystemColors.ControlDark
+        Me.ltMain.RowCount = 2
+        Me.ltMain.RowSpacing = 8
+        Me.ltMain.Size = New System.Drawing.Size(630, 336)
+        '
+        'cellHeader
+        '
+        Me.cellHeader.AccessibleRole = System.Windows.Forms.AccessibleRole.Pane
+        Me.cellHeader.AlignH = AlignHorizontal.Stretch
+        Me.cellHeader.AlignV = AlignVertical.Stretch
+        Me.cellHeader.BackColor = System.Drawing.SystemColors.Control
+        Me.cellHeader.BorderStyle = TorrolinLayoutCell.CellBorderStyle.Etched
+        Me.cellHeader.Column = 0
+        Me.cellHeader.ColumnSpan = 1
+        Me.cellHeader.Controls.Add(Me.lblHeader)
+        Me.cellHeader.EtchLightColor = System.Drawing.SystemColors.ControlLightLight
+        Me.cellHeader.EtchShadowColor = System.Drawing.SystemColors.ControlDark
+        Me.cellHeader.HeightMin = 0
+        Me.cellHeader.HeightResizable = False
+        Me.cellHeader.HeightScale = MeasureScale.Fixed
+        Me.cellHeader.HeightUnits = 32
+        Me.cellHeader.Name = "cellHeader"
+        Me.cellHeader.Row = 0
+        Me.cellHeader.RowSpan = 1
+        Me.cellHeader.WidthMin = 0
+        Me.cellHeader.WidthResizable = False
+        Me.cellHeader.WidthScale = MeasureScale.AutoSize
+        Me.cellHeader.WidthUnits = 0
+        '
+        'lblHeader
+        '
+        Me.lblHeader.AutoEllipsis = True
+        Me.lblHeader.BackColor = System.Drawing.Color.Transparent
+        Me.lblHeader.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lblHeader.Font = New System.Drawing.Font("Courier New", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblHeader.Name = "lblHeader"
+        Me.lblHeader.Text = "Properties"
+        Me.lblHeader.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lblHeader.UseMnemonic = False
+        '
+        'cellTable
+        '
+        Me.cellTable.AccessibleRole = System.Windows.Forms.AccessibleRole.Pane
+        Me.cellTable.AlignH = AlignHorizontal.Stretch
+        Me.cellTable.AlignV = AlignVertical.Stretch
+        Me.cellTable.BackColor = System.Drawing.SystemColors.Control
+        Me.cellTable.BorderStyle = TorrolinLayoutCell.CellBorderStyle.None
+        Me.cellTable.Column = 0
+        Me.cellTable.ColumnSpan = 1
+        Me.cellTable.Controls.Add(Me.tblProperties)
+        Me.cellTable.EtchLightColor = System.Drawing.SystemColors.ControlLightLight
+        Me.cellTable.EtchShadowColor = System.Drawing.SystemColors.ControlDark
+        Me.cellTable.HeightMin = 64
+        Me.cellTable.HeightResizable = True
+        Me.cellTable.HeightScale = MeasureScale.AutoSize
+        Me.cellTable.HeightUnits = 0
+        Me.cellTable.Name = "cellTable"
+        Me.cellTable.Row = 1
+        Me.cellTable.RowSpan = 1
+        Me.cellTable.WidthMin = 0
+        Me.cellTable.WidthResizable = False
+        Me.cellTable.WidthScale = MeasureScale.AutoSize
+        Me.cellTable.WidthUnits = 0
+        '
+        'tblProperties
+        '
+        Me.tblProperties.ColumnPadding = 8
+        Me.tblProperties.Columns.Add(Me.colName)
+        Me.tblProperties.Columns.Add(Me.colValue)
+        Me.tblProperties.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.tblProperties.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.tblProperties.GridColumnColor = System.Drawing.Color.LightGray
+        Me.tblProperties.GridRowColor = System.Drawing.Color.LightGray
+        Me.tblProperties.HeaderBackColor = System.Drawing.SystemColors.Control
+        Me.tblProperties.HeaderBorderColor = System.Drawing.SystemColors.ControlDark
+        Me.tblProperties.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.tblProperties.HeaderPadding = 4
+        Me.tblProperties.Mode = CodeTable.SelectionMode.Highlight
+        Me.tblProperties.Name = "tblProperties"
+        Me.tblProperties.RowMinHeight = 0
+        Me.tblProperties.RowPadding = 3
+        Me.tblProperties.SelectMax = 0
+        Me.tblProperties.TableBackColor = System.Drawing.Color.White
+        '
+        'colName
+        '
+        Me.colName.Align = CodeTable.ColumnAlign.Left
+        Me.colName.Ellipsis = CodeTable.EllipsisMode.Right
+        Me.colName.ExpandToContents = True
+        Me.colName.Font = New System.Drawing.Font("Courier New", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.colName.HeaderAlign = CodeTable.ColumnAlign.Left
+        Me.colName.MinWidth = 8
+        Me.colName.Resizable = False
+        Me.colName.Title = "Name"
+        Me.colName.Width = 64
+        '
+        'colValue
+        '
+        Me.colValue.Align = CodeTable.ColumnAlign.Left
+        Me.colValue.Ellipsis = CodeTable.EllipsisMode.Right
+        Me.colValue.ExpandToContents = True
+        Me.colValue.Font = New System.Drawing.Font("Courier New", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.colValue.HeaderAlign = CodeTable.ColumnAlign.Left
+        Me.colValue.MinWidth = 8
+        Me.colValue.Resizable = True
+        Me.colValue.Title = "Value"
+        Me.colValue.Width = 64
+        '
+        'WindowProperties
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(630, 336)
+        Me.Controls.Add(Me.ltMain)
+        Me.Name = "WindowProperties"
+        Me.Text = "Properties"
+        Me.cellTable.ResumeLayout(False)
+        Me.cellHeader.ResumeLayout(False)
+        Me.ltMain.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents ltMain As TorrolinLayoutTable
+    Friend WithEvents cellHeader As TorrolinLayoutCell
+    Friend WithEvents lblHeader As System.Windows.Forms.Label
+    Friend WithEvents cellTable As TorrolinLayoutCell
+    Friend WithEvents tblProperties As CodeTable
+    Friend colName, colValue As CodeTable.Column
+End Class
