@@ -1,3 +1,5 @@
+Option Compare Text
+
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class WindowLog
     Inherits System.Windows.Forms.Form

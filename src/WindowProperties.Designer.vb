@@ -1,3 +1,5 @@
+Option Compare Text
+
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class WindowProperties
     Inherits System.Windows.Forms.Form
