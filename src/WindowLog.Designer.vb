@@ -41,8 +41,6 @@ Partial Class WindowLog
         '
         'ltMain
         '
-        Me.ltMain.AccessibleRole = System.Windows.Forms.AccessibleRole.Pane
-        Me.ltMain.BackColor = System.Drawing.SystemColors.Control
         Me.ltMain.ColumnCount = 1
         Me.ltMain.ColumnSpacing = 8
         Me.ltMain.Controls.Add(Me.cellHeader)
@@ -62,27 +60,17 @@ Partial Class WindowLog
         '
         'cellHeader
         '
-        Me.cellHeader.AccessibleRole = System.Windows.Forms.AccessibleRole.Pane
         Me.cellHeader.AlignH = AlignHorizontal.Stretch
         Me.cellHeader.AlignV = AlignVertical.Stretch
-        Me.cellHeader.BackColor = System.Drawing.SystemColors.Control
         Me.cellHeader.BorderStyle = TorrolinLayoutCell.CellBorderStyle.Etched
         Me.cellHeader.Column = 0
-        Me.cellHeader.ColumnSpan = 1
         Me.cellHeader.Controls.Add(Me.lblHeader)
-        Me.cellHeader.EtchLightColor = System.Drawing.SystemColors.ControlLightLight
-        Me.cellHeader.EtchShadowColor = System.Drawing.SystemColors.ControlDark
         Me.cellHeader.HeightMin = 0
         Me.cellHeader.HeightResizable = False
         Me.cellHeader.HeightScale = MeasureScale.Fixed
         Me.cellHeader.HeightUnits = 32
         Me.cellHeader.Name = "cellHeader"
         Me.cellHeader.Row = 0
-        Me.cellHeader.RowSpan = 1
-        Me.cellHeader.WidthMin = 0
-        Me.cellHeader.WidthResizable = False
-        Me.cellHeader.WidthScale = MeasureScale.AutoSize
-        Me.cellHeader.WidthUnits = 0
         '
         'lblHeader
         '
@@ -97,27 +85,17 @@ Partial Class WindowLog
         '
         'cellTable
         '
-        Me.cellTable.AccessibleRole = System.Windows.Forms.AccessibleRole.Pane
         Me.cellTable.AlignH = AlignHorizontal.Stretch
         Me.cellTable.AlignV = AlignVertical.Stretch
-        Me.cellTable.BackColor = System.Drawing.SystemColors.Control
         Me.cellTable.BorderStyle = TorrolinLayoutCell.CellBorderStyle.None
         Me.cellTable.Column = 0
-        Me.cellTable.ColumnSpan = 1
         Me.cellTable.Controls.Add(Me.tblLog)
-        Me.cellTable.EtchLightColor = System.Drawing.SystemColors.ControlLightLight
-        Me.cellTable.EtchShadowColor = System.Drawing.SystemColors.ControlDark
         Me.cellTable.HeightMin = 64
         Me.cellTable.HeightResizable = True
         Me.cellTable.HeightScale = MeasureScale.AutoSize
         Me.cellTable.HeightUnits = 0
         Me.cellTable.Name = "cellTable"
         Me.cellTable.Row = 1
-        Me.cellTable.RowSpan = 1
-        Me.cellTable.WidthMin = 0
-        Me.cellTable.WidthResizable = False
-        Me.cellTable.WidthScale = MeasureScale.AutoSize
-        Me.cellTable.WidthUnits = 0
         '
         'tblLog
         '

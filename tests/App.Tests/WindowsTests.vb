@@ -87,6 +87,8 @@ Public Class WindowsTests
             DoubleClick(BuilderUI.frmSymbols, "tblGroups_RowDoubleClicked", 0)
             Assert.Equal("Comment Line", BuilderUI.frmGroupInfo.tblProperties.Rows(2, 1))
             Assert.Same(Main, BuilderUI.frmGroupInfo.MdiParent)
+            DoubleClick(BuilderUI.frmGroupInfo, "tblNesting_RowDoubleClicked", 1)
+            Assert.Equal("Comment Start", BuilderUI.frmGroupInfo.tblProperties.Rows(2, 1))
 
             Main.menuWindowRules.PerformClick()
             DoubleClick(BuilderUI.frmProductions, "tblProductions_RowDoubleClicked", 0)
