@@ -30,6 +30,9 @@ Module BuilderUI
     Public frmPredefinedSets As WindowPredefinedSets
     Public frmSymbolInfo As WindowSymbolInfo
     Public frmGroupInfo As WindowGroupInfo
+    Public frmLALR As WindowLALR
+    Public frmNullableFirst As WindowNullableFirst
+    Public frmDFA As WindowDFA
 
     ''' <summary>
     ''' Refills the main window and every open window that shows the grammar or its tables.

@@ -17,12 +17,15 @@ Public Class WindowCharSets
     End Sub
 
     Sub UpdateData() Implements IUpdateForm.UpdateData
-        lblHeader.Text = BuildTables.CharSet.Count & " character sets"
+        lblHeader.Text = BuildTables.CharSet.Count & " character sets, " & BuildTables.DFACharSet.Count & " used by the DFA"
         With tblCharSets
             .BeginPopulate()
             .ClearRows()
             For Each Item As CharSetBuild In BuildTables.CharSet
                 .Add(Item.TableIndex, "{" & Item.Name & "}", Item.Chars.ToString())
+            Next
+            For Index As Integer = 0 To BuildTables.DFACharSet.Count - 1
+                .Add(Index, "DFA set " & Index, BuildTables.DFACharSet(Index).ToString())
             Next
             .EndPopulate()
         End With

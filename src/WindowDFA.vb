@@ -59,7 +59,7 @@ Public Class WindowDFA
     End Sub
 
     Private Sub tblStates_RowDoubleClicked(ByVal e As System.Windows.Forms.MouseEventArgs, ByVal RowIndex As Integer, ByVal ColumnIndex As Integer) Handles tblStates.RowDoubleClicked
-        ' If tblStates.Rows.Item(RowIndex).Tag IsNot Nothing Then BuilderUI.ShowSymbolInfo(tblStates.Rows.Item(RowIndex).Tag) ' joined at merge
+        If tblStates.Rows.Item(RowIndex).Tag IsNot Nothing Then BuilderUI.ShowSymbolInfo(tblStates.Rows.Item(RowIndex).Tag)
     End Sub
 
 #End Region

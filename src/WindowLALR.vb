@@ -60,7 +60,7 @@ Public Class WindowLALR
     End Sub
 
     Private Sub tblStates_RowDoubleClicked(ByVal e As System.Windows.Forms.MouseEventArgs, ByVal RowIndex As Integer, ByVal ColumnIndex As Integer) Handles tblStates.RowDoubleClicked
-        'If TypeOf tblStates.Rows.Item(RowIndex).Tag Is Integer Then BuilderUI.ShowSymbolInfo(tblStates.Rows.Item(RowIndex).Tag) ' joined at merge
+        If TypeOf tblStates.Rows.Item(RowIndex).Tag Is Integer Then BuilderUI.ShowSymbolInfo(tblStates.Rows.Item(RowIndex).Tag)
     End Sub
 
 #End Region

@@ -22,6 +22,23 @@ Partial Public Class WindowMain
         RunAnalyze()
     End Sub
 
+    ''' <summary>
+    ''' Runs a build step, and opens the log when the step left errors or warnings in it.
+    ''' </summary>
+    Private Sub RunStep(ByVal BuildStep As Func(Of Boolean), ByVal Section As String)
+        BuildStep()
+        BuilderUI.UpdateAllForms()
+        If BuildTables.Log.Any(Function(Entry) Entry.Section = Section And Entry.Severity <> LogSeverity.Details) Then BuilderUI.ShowWindow(BuilderUI.frmLog)
+    End Sub
+
+    Private Sub menuProjectCreateLALR_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuProjectCreateLALR.Click
+        RunStep(AddressOf LALRBuild.CreateTables, "LALR")
+    End Sub
+
+    Private Sub menuProjectCreateDFA_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuProjectCreateDFA.Click
+        RunStep(AddressOf DFABuild.CreateTables, "DFA")
+    End Sub
+
     Private Sub menuProjectReset_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuProjectReset.Click
         BuilderApp.ResetBuild()
     End Sub
@@ -31,7 +48,9 @@ Partial Public Class WindowMain
     ''' </summary>
     Private Sub btnContinue_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnContinue.Click
         Select Case BuilderApp.State
-            Case BuilderApp.BuildState.Start, BuilderApp.BuildState.GrammarError : RunAnalyze()
+            Case BuilderApp.BuildState.Start, BuilderApp.BuildState.GrammarError, BuilderApp.BuildState.LALRError, BuilderApp.BuildState.DFAError : RunAnalyze()
+            Case BuilderApp.BuildState.GrammarReady, BuilderApp.BuildState.GrammarWarning, BuilderApp.BuildState.DFAReady : RunStep(AddressOf LALRBuild.CreateTables, "LALR")
+            Case BuilderApp.BuildState.LALRReady, BuilderApp.BuildState.LALRWarning : RunStep(AddressOf DFABuild.CreateTables, "DFA")
         End Select
     End Sub
 
@@ -61,6 +80,18 @@ Partial Public Class WindowMain
 
     Private Sub menuWindowLog_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowLog.Click, tsbShowLog.Click
         BuilderUI.ShowWindow(BuilderUI.frmLog)
+    End Sub
+
+    Private Sub menuWindowLALR_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowLALR.Click, tsbShowLALR.Click
+        BuilderUI.ShowWindow(BuilderUI.frmLALR)
+    End Sub
+
+    Private Sub menuWindowNullableAndFirst_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowNullableAndFirst.Click
+        BuilderUI.ShowWindow(BuilderUI.frmNullableFirst)
+    End Sub
+
+    Private Sub menuWindowDFA_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowDFA.Click, tsbShowDFA.Click
+        BuilderUI.ShowWindow(BuilderUI.frmDFA)
     End Sub
 
     Private Sub menuWindowPredefined_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowPredefined.Click

@@ -48,7 +48,7 @@ Public Class WindowNullableFirst
     End Sub
 
     Private Sub tblSets_RowDoubleClicked(ByVal e As System.Windows.Forms.MouseEventArgs, ByVal RowIndex As Integer, ByVal ColumnIndex As Integer) Handles tblSets.RowDoubleClicked
-        'If TypeOf tblSets.Rows.Item(RowIndex).Tag Is Integer Then BuilderUI.ShowSymbolInfo(tblSets.Rows.Item(RowIndex).Tag) ' joined at merge
+        If TypeOf tblSets.Rows.Item(RowIndex).Tag Is Integer Then BuilderUI.ShowSymbolInfo(tblSets.Rows.Item(RowIndex).Tag)
     End Sub
 
 #End Region

@@ -183,10 +183,14 @@ Public Class AnalyzeTests
             Assert.Same(Main, BuilderUI.frmLog.MdiParent)
             Assert.Equal("0 errors, 1 warnings", BuilderUI.frmLog.lblHeader.Text)
 
-            ' Next on a warning is the LALR step, not Analyze again.
-            BuilderUI.frmGrammar.txtGrammar.Text = Calc.Replace("""Start Symbol"" = <Program>", "")
+            ' Next on a warning is the LALR step, then the DFA step.
             Main.btnContinue.PerformClick()
-            Assert.Equal(BuilderApp.BuildState.GrammarWarning, BuilderApp.State)
+            Assert.Equal(BuilderApp.BuildState.LALRReady, BuilderApp.State)
+            Assert.Equal("LALR Tables Created", Main.lblStateTitle.Text)
+            Main.btnContinue.PerformClick()
+            Assert.Equal(BuilderApp.BuildState.Complete, BuilderApp.State)
+            Assert.Equal("Complete", Main.lblStateTitle.Text)
+            BuilderUI.frmGrammar.txtGrammar.Text = Calc.Replace("""Start Symbol"" = <Program>", "")
 
             ' An edit sends the panel back to its first step, and Next analyzes again.
             BuilderUI.frmGrammar.txtGrammar.Insert("!")

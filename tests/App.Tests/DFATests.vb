@@ -103,6 +103,33 @@ Public Class DFATests
     End Sub
 
     <Fact>
+    Public Sub CreateDFAMenuTokenizesAnAnalyzedGrammar()
+        Dim Main As WindowMain = AnalyzeTests.StartMain()
+        Try
+            BuilderUI.frmGrammar.txtGrammar.Text = String.Join(vbCrLf, {
+                """Start Symbol"" = <S>",
+                """Case Sensitive"" = True",
+                "Identifier = {Letter}{Alphanumeric}*",
+                "Number = {Digit}+",
+                "Comment Start = '/*'",
+                "Comment End = '*/'",
+                "<S> ::= 'if' Identifier 'then' <S> | Identifier '=' Number | Identifier '==' Number"})
+            Main.menuProjectAnalyzeGrammar.PerformClick()
+            Main.menuProjectCreateDFA.PerformClick()
+
+            Assert.Equal(BuilderApp.BuildState.DFAReady, BuilderApp.State)
+            Assert.Empty(DFAErrors())
+            Dim Read As String() = {"if", "iff", "If", "x1", "42", "  ", "=", "==", "/*", "*/", "/", "1a"}
+            Assert.Equal({"if", "Identifier", "Identifier", "Identifier", "Number", "Whitespace", "=", "==", "Comment Start", "Comment End", "", ""}, Read.Select(Function(Text) Accepts(Text)).ToArray())
+
+            Main.menuWindowDFA.PerformClick()
+            Assert.Equal(BuildTables.DFA.Sum(Function(State) Math.Max(1, State.Edges.Count)), BuilderUI.frmDFA.tblStates.Rows.Count)
+        Finally
+            AnalyzeTests.CloseMain(Main)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CaseInsensitiveLettersMatchBothCasesAndKeywordsWin()
         For Each Sensitive As Boolean In {False, True}
             Analyzed(Sensitive)

@@ -42,20 +42,36 @@ Public Class LALRTests
     End Function
 
     <Fact>
-    Public Sub ExpressionGrammarBuildsTheTextbookStates()
-        Grammar("E ::= E + T", "E ::= T", "T ::= T * F", "T ::= F", "F ::= ( E )", "F ::= id")
+    Public Sub CreateLALRMenuBuildsTheTextbookStates()
+        Dim Main As WindowMain = AnalyzeTests.StartMain()
+        Try
+            BuilderUI.frmGrammar.txtGrammar.Text = String.Join(vbCrLf, {
+                """Start Symbol"" = <E>",
+                "id = {Letter}+",
+                "<E> ::= <E> '+' <T> | <T>",
+                "<T> ::= <T> '*' <F> | <F>",
+                "<F> ::= '(' <E> ')' | id"})
+            Main.menuProjectAnalyzeGrammar.PerformClick()
+            Main.menuProjectCreateLALR.PerformClick()
 
-        Assert.True(LALRBuild.CreateTables())
-        Assert.Equal(BuilderApp.BuildState.LALRReady, BuilderApp.State)
-        Assert.Equal(12, BuildTables.LALR.Count)
-        Assert.Equal(0, BuildTables.InitialLALRState)
-        Assert.Equal(0, BuildTables.LogCount(LogSeverity.Warning) + BuildTables.LogCount(LogSeverity.Error))
-        Assert.Equal("E Goto 1, T Goto 2, F Goto 3, ( Shift 4, id Shift 5", Actions(0))
-        Assert.Equal("EOF Accept 0, + Shift 6", Actions(1))
-        Assert.Equal("EOF Reduce 1, + Reduce 1, * Shift 7, ) Reduce 1", Actions(2))
-        Assert.Equal("EOF Reduce 4, + Reduce 4, * Reduce 4, ) Reduce 4", Actions(11))
-        Assert.Equal("<E> ::= <E> · '+' <T>", LALRBuild.ItemText(BuildTables.LALR(1).Items(1)))
-        Assert.Equal("EOF +", String.Join(" ", BuildTables.LALR(1).Items(1).Lookahead.Select(Function(Item) Item.Name)))
+            Assert.Equal(BuilderApp.BuildState.LALRReady, BuilderApp.State)
+            Assert.Equal(12, BuildTables.LALR.Count)
+            Assert.Equal(0, BuildTables.InitialLALRState)
+            Assert.Equal(0, BuildTables.LogCount(LogSeverity.Warning) + BuildTables.LogCount(LogSeverity.Error))
+            Assert.Equal("id Shift 5, ( Shift 4, E Goto 1, T Goto 2, F Goto 3", Actions(0))
+            Assert.Equal("EOF Accept 0, + Shift 6", Actions(1))
+            Assert.Equal("EOF Reduce 1, + Reduce 1, * Shift 7, ) Reduce 1", Actions(2))
+            Assert.Equal("EOF Reduce 4, + Reduce 4, * Reduce 4, ) Reduce 4", Actions(11))
+            Assert.Equal("<E> ::= <E> · '+' <T>", LALRBuild.ItemText(BuildTables.LALR(1).Items(1)))
+            Assert.Equal("EOF +", String.Join(" ", BuildTables.LALR(1).Items(1).Lookahead.Select(Function(Item) Item.Name)))
+
+            Main.menuWindowLALR.PerformClick()
+            Assert.Equal("LALR States: 12", BuilderUI.frmLALR.lblHeader.Text)
+            Main.menuWindowNullableAndFirst.PerformClick()
+            Assert.Equal(3, BuilderUI.frmNullableFirst.tblSets.Rows.Count)
+        Finally
+            AnalyzeTests.CloseMain(Main)
+        End Try
     End Sub
 
     <Fact>
