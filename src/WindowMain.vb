@@ -105,4 +105,129 @@ Partial Public Class WindowMain
         RefreshControls()
     End Sub
 
+#Region "Export"
+
+    ''' <summary>
+    ''' Asks where to write with the usual dialog, suggesting the grammar's name; "" when the user
+    ''' cancels.
+    ''' </summary>
+    Private Function AskSavePath(ByVal Title As String, ByVal Filter As String, ByVal Extension As String, Optional ByVal Suffix As String = "") As String
+        Using Dialog As New SaveFileDialog
+            Dialog.Title = Title
+            Dialog.Filter = Filter & "|All Files (*.*)|*.*"
+            Dialog.DefaultExt = Extension
+            Dialog.FileName = Export.GrammarName() & Suffix & "." & Extension
+            If Dialog.ShowDialog(Me) <> DialogResult.OK Then Return ""
+            Return Dialog.FileName
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Runs Write on a file the user names, after checking that the tables it needs exist (Need:
+    ''' Nothing for none, else Export.Missing's argument), and tells in the status line where it wrote.
+    ''' </summary>
+    Private Sub ExportFile(ByVal Title As String, ByVal Filter As String, ByVal Extension As String, ByVal Need As Boolean?, ByVal Write As Action(Of String), Optional ByVal Suffix As String = "")
+        If Need.HasValue AndAlso Export.Missing(Need.Value) <> "" Then
+            MessageBox.Show(Export.Missing(Need.Value), Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return
+        End If
+        Dim Path As String = AskSavePath(Title, Filter, Extension, Suffix)
+        If Path = "" Then Return
+        Try
+            Write(Path)
+            lblStatus.Text = "Written to " & Path
+        Catch ex As Exception When TypeOf ex Is IO.IOException Or TypeOf ex Is UnauthorizedAccessException
+            MessageBox.Show("The file could not be written: " & ex.Message, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub WriteText(ByVal Path As String, ByVal Text As String)
+        IO.File.WriteAllText(Path, Text, New System.Text.UTF8Encoding(False))
+    End Sub
+
+    ''' <summary>
+    ''' Project > Save the Tables, and the state panel's Next once the tables are built: asks for the
+    ''' file and writes it; the panel then shows the tables saved.
+    ''' </summary>
+    Public Sub SaveTablesAs()
+        ExportFile("Save the Tables", "Grammar Tables (*." & TablesFile.Extension & ")|*." & TablesFile.Extension, TablesFile.Extension, True,
+                   Sub(Path) TablesFile.Save(Path))
+    End Sub
+
+    Private Sub menuProjectSaveTables_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuProjectSaveTables.Click
+        SaveTablesAs()
+    End Sub
+
+    ''' <summary>
+    ''' Asks for one of the shipped templates, then where to write the program filled from it.
+    ''' </summary>
+    Private Sub menuProjectSkeletonProgram_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuProjectSkeletonProgram.Click
+        If Export.Missing(False) <> "" Then
+            MessageBox.Show(Export.Missing(False), "Create a Skeleton Program", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return
+        End If
+        Dim Template As String
+        Using Dialog As New OpenFileDialog
+            Dialog.Title = "Choose a Program Template"
+            Dialog.Filter = "Program Templates (*.template)|*.template"
+            Dialog.InitialDirectory = SkeletonProgram.TemplateFolder()
+            If Dialog.ShowDialog(Me) <> DialogResult.OK Then Return
+            Template = IO.File.ReadAllText(Dialog.FileName)
+        End Using
+        Dim Extension As String = SkeletonProgram.HeaderValue(Template, "Extension")
+        ExportFile("Create a Skeleton Program", "Program Files (*." & Extension & ")|*." & Extension, Extension, Nothing,
+                   Sub(Path) WriteText(Path, SkeletonProgram.Fill(Template)))
+    End Sub
+
+    Private Sub menuToolsCreateWebPage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuToolsCreateWebPage.Click
+        ExportFile("Create a Web Page", "Web Pages (*.html)|*.html", "html", False, Sub(Path) WriteText(Path, WebPage.Create(BuilderUI.frmGrammar.txtGrammar)))
+    End Sub
+
+    Private Sub menuToolsExportText_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuToolsExportText.Click
+        ExportFile("Export the Tables as Formatted Text", "Text Files (*.txt)|*.txt", "txt", False, Sub(Path) WriteText(Path, Export.FormattedText()))
+    End Sub
+
+    Private Sub menuToolsExportXML_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuToolsExportXML.Click
+        ExportFile("Export the Tables as XML", "XML Files (*.xml)|*.xml", "xml", False, Sub(Path) Export.XML().Save(Path))
+    End Sub
+
+    Private Sub menuToolsExportYACC_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuToolsExportYACC.Click
+        ExportFile("Export the Tables as a YACC / Bison Grammar", "YACC / Bison Grammars (*.y)|*.y", "y", False, Sub(Path) WriteText(Path, Export.YACC()))
+    End Sub
+
+    Private Sub menuToolsSaveLog_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuToolsSaveLog.Click
+        ExportFile("Save the Log", "Text Files (*.txt)|*.txt", "txt", Nothing, Sub(Path) WriteText(Path, Export.LogText()), " Log")
+    End Sub
+
+    ''' <summary>
+    ''' File > Import a YACC / Bison Grammar: the chosen .y file's tokens and rules as a new grammar.
+    ''' </summary>
+    Private Sub menuFileExport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuFileExport.Click
+        ' joined at merge: the save-first question (issue 3) before the editor's grammar is replaced
+        Using Dialog As New OpenFileDialog
+            Dialog.Title = "Import a YACC / Bison Grammar"
+            Dialog.Filter = "YACC / Bison Grammars (*.y)|*.y|All Files (*.*)|*.*"
+            If Dialog.ShowDialog(Me) <> DialogResult.OK Then Return
+            Dim Text As String = YACCImport.Convert(IO.File.ReadAllText(Dialog.FileName), IO.Path.GetFileNameWithoutExtension(Dialog.FileName))
+            If Text Is Nothing Then
+                MessageBox.Show("No rules were found in " & Dialog.FileName & ".", Dialog.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Else
+                ShowImportedGrammar(Text)
+            End If
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Puts the grammar text into the editor as a new, modified grammar and drops the build.
+    ''' </summary>
+    Friend Sub ShowImportedGrammar(ByVal Text As String)
+        BuilderUI.frmGrammar.txtGrammar.Text = Text
+        BuilderUI.GrammarFileName = ""
+        BuilderUI.GrammarModified = True
+        UpdateWindowTitle()
+        BuilderApp.ResetBuild()
+    End Sub
+
+#End Region
+
 End Class
