@@ -9,8 +9,9 @@ Option Compare Text
 ''' %{ ... %} blocks, actions { ... } with their nested braces, &lt;type&gt; tags, %prec and its
 ''' symbol, %empty, [named] references, other directives, everything after the second %%, and
 ''' the alternatives that use yacc's error token. A 'c' character token becomes the literal 'c',
-''' an aliased "string" its token, another "string" a literal. Each token becomes a terminal that
-''' reads its own name (NUMBER = 'NUMBER'): every such terminal is a distinct fixed string, so the
+''' an aliased "string" its token, another "string" a literal. A token with a "string" alias is
+''' defined by it (EQ = '=='); any other becomes a terminal that reads its own name
+''' (NUMBER = 'NUMBER'): every such terminal is a distinct fixed string, so the
 ''' grammar analyzes and builds cleanly, and the user writes each real definition in its place.
 ''' The character tokens '\n', '\t' and '\r' become the terminals LF, HT and CR.
 ''' </remarks>
@@ -78,13 +79,12 @@ Module YACCImport
             ElseIf Token.StartsWith("""") AndAlso Aliases.ContainsKey(Token) Then
                 Current.Add(Aliases(Token))
             ElseIf Token.StartsWith("'") Or Token.StartsWith("""") Then
-                Dim Literal As String = Unescape(Token.Substring(1, Token.Length - 2))
-                Dim Control As Integer = Array.IndexOf({vbLf, vbTab, vbCr}, Literal)
+                Dim Control As Integer = Array.IndexOf({vbLf, vbTab, vbCr}, Unescape(Token.Substring(1, Token.Length - 2)))
                 If Control >= 0 Then
                     Current.Add(ControlNames(Control))
                     If Not Terminals.Contains(ControlNames(Control)) Then Terminals.Add(ControlNames(Control))
                 Else
-                    Current.Add("'" & Literal.Replace("'", "''") & "'")
+                    Current.Add(Literal(Token))
                 End If
             End If
             n += 1
@@ -97,9 +97,12 @@ Module YACCImport
         Result.Append("""Case Sensitive"" = True" & vbCrLf)
         If Terminals.Count > 0 Then
             Result.Append(vbCrLf)
-            Result.Append("! Each token reads its own name until its real definition replaces it." & vbCrLf)
+            Result.Append("! Each token without a definition reads its own name until one replaces it." & vbCrLf)
             For Each Terminal As String In Terminals
-                Result.Append(Terminal & " = " & If(ControlNames.Contains(Terminal), "{" & Terminal & "}", "'" & Terminal & "'") & vbCrLf)
+                Dim Definition As String = "'" & Terminal & "'"
+                If ControlNames.Contains(Terminal) Then Definition = "{" & Terminal & "}"
+                If Aliases.ContainsValue(Terminal) Then Definition = Literal(Aliases.First(Function(Pair) String.Equals(Pair.Value, Terminal)).Key)
+                Result.Append(Terminal & " = " & Definition & vbCrLf)
             Next
         End If
         For Each Rule As String In Rules
@@ -118,6 +121,13 @@ Module YACCImport
     ''' predefined set of its name.
     ''' </summary>
     Private ReadOnly ControlNames As String() = {"LF", "HT", "CR"}
+
+    ''' <summary>
+    ''' A 'c' or "string" token of the .y file as a grammar literal.
+    ''' </summary>
+    Private Function Literal(ByVal Token As String) As String
+        Return "'" & Unescape(Token.Substring(1, Token.Length - 2)).Replace("'", "''") & "'"
+    End Function
 
     Private Function IsName(ByVal Token As String) As Boolean
         Return System.Text.RegularExpressions.Regex.IsMatch(Token, "^[A-Za-z_.][A-Za-z0-9_.]*$")
