@@ -51,6 +51,8 @@ Partial Public Class WindowMain
             Case BuilderApp.BuildState.Start, BuilderApp.BuildState.GrammarError, BuilderApp.BuildState.LALRError, BuilderApp.BuildState.DFAError : RunAnalyze()
             Case BuilderApp.BuildState.GrammarReady, BuilderApp.BuildState.GrammarWarning, BuilderApp.BuildState.DFAReady : RunStep(AddressOf LALRBuild.CreateTables, "LALR")
             Case BuilderApp.BuildState.LALRReady, BuilderApp.BuildState.LALRWarning : RunStep(AddressOf DFABuild.CreateTables, "DFA")
+            Case BuilderApp.BuildState.DFAWarning, BuilderApp.BuildState.Complete, BuilderApp.BuildState.TablesSaved
+                If BuildTables.LALR.Count = 0 Then RunStep(AddressOf LALRBuild.CreateTables, "LALR") Else SaveTablesAs()
         End Select
     End Sub
 

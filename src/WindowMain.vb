@@ -208,7 +208,7 @@ Partial Public Class WindowMain
             Dialog.Title = "Import a YACC / Bison Grammar"
             Dialog.Filter = "YACC / Bison Grammars (*.y)|*.y|All Files (*.*)|*.*"
             If Dialog.ShowDialog(Me) <> DialogResult.OK Then Return
-            Dim Text As String = YACCImport.Convert(IO.File.ReadAllText(Dialog.FileName), IO.Path.GetFileNameWithoutExtension(Dialog.FileName))
+            Dim Text As String = YACCImport.ToGrammar(IO.File.ReadAllText(Dialog.FileName), IO.Path.GetFileNameWithoutExtension(Dialog.FileName))
             If Text Is Nothing Then
                 MessageBox.Show("No rules were found in " & Dialog.FileName & ".", Dialog.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else

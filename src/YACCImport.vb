@@ -20,7 +20,7 @@ Module YACCImport
     ''' <summary>
     ''' The grammar text for the .y file's Text, named Name, or Nothing when it has no rules.
     ''' </summary>
-    Public Function Convert(ByVal Text As String, ByVal Name As String) As String
+    Public Function ToGrammar(ByVal Text As String, ByVal Name As String) As String
         Dim Tokens As List(Of String) = Scan(Text)
         Dim Terminals As New List(Of String)
         Dim Aliases As New Dictionary(Of String, String)(StringComparer.Ordinal)

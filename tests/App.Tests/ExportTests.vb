@@ -6,18 +6,8 @@ Option Compare Text
 ''' </summary>
 Public Class ExportTests
 
-    Private Shared Function Chars(ByVal Text As String) As RegExpNode
-        Return New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = New CharacterSet(Text)}
-    End Function
-
-    Private Shared Function Node(ByVal Kind As RegExpKind, ByVal Quantifier As String, ByVal ParamArray Children() As RegExpNode) As RegExpNode
-        Dim Result As New RegExpNode With {.Kind = Kind, .Quantifier = Quantifier}
-        Result.Children.AddRange(Children)
-        Return Result
-    End Function
-
-    Private Shared Function Add(ByVal Name As String, ByVal Type As SymbolType, Optional ByVal Expression As RegExpNode = Nothing) As SymbolBuild
-        Dim Symbol As New SymbolBuild(Name, Type) With {.TableIndex = BuildTables.Symbol.Count, .Expression = Expression}
+    Private Shared Function Add(ByVal Name As String, ByVal Type As SymbolType) As SymbolBuild
+        Dim Symbol As New SymbolBuild(Name, Type) With {.TableIndex = BuildTables.Symbol.Count}
         BuildTables.Symbol.Add(Symbol)
         Return Symbol
     End Function
@@ -30,36 +20,23 @@ Public Class ExportTests
 
     ''' <summary>
     ''' The expression grammar with a line comment group, analyzed, then its LALR and DFA tables
-    ''' built. Symbols: 0 EOF, 1 Error, 2 Whitespace, 3 Identifier, 4 '+', 5 '*', 6 '(', 7 ')',
-    ''' 8 Comment, 9 Comment Line, 10 &lt;E&gt;, 11 &lt;T&gt;, 12 &lt;F&gt;.
+    ''' built. Symbols: 0 EOF, 1 Error, 2 Identifier, 3 Whitespace, 4 Comment, 5 Comment Line, 6 '+',
+    ''' 7 '*', 8 '(', 9 ')', 10 &lt;E&gt;, 11 &lt;T&gt;, 12 &lt;F&gt;.
     ''' </summary>
     Private Shared Sub BuildExpressionGrammar()
         BuilderUI.frmMain = Nothing
         BuilderUI.GrammarFileName = ""
         BuilderApp.ResetBuild()
-        For Each Pair In {({"Name", "Expr"}), ({"Start Symbol", "<E>"}), ({"Case Sensitive", "False"})}
-            BuildTables.Properties.Add(New PropertyBuild With {.Name = Pair(0), .Value = Pair(1)})
-        Next
-        Add("EOF", SymbolType.EndOfFile)
-        Add("Error", SymbolType.Error)
-        Add("Whitespace", SymbolType.Noise, Node(RegExpKind.Kleene, "+", Chars(" " & vbTab)))
-        Dim Letter As New CharacterSet(AscW("a"), AscW("z"))
-        Dim Id = Add("Identifier", SymbolType.Content, Node(RegExpKind.Sequence, "", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Letter},
-                     Node(RegExpKind.Kleene, "*", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Letter.Union(New CharacterSet("0123456789"))})))
-        Dim Plus = Add("+", SymbolType.Content, Chars("+")), Times = Add("*", SymbolType.Content, Chars("*"))
-        Dim Open = Add("(", SymbolType.Content, Chars("(")), Close = Add(")", SymbolType.Content, Chars(")"))
-        Dim Comment = Add("Comment", SymbolType.Noise)
-        Dim CommentLine = Add("Comment Line", SymbolType.GroupStart, Node(RegExpKind.Sequence, "", Chars("/"), Chars("/")))
-        BuildTables.Group.Add(New GroupBuild With {.Name = "Comment", .Container = Comment, .Start = CommentLine, .Advance = AdvanceMode.Character, .Ending = EndingMode.Open})
-        Dim E = Add("E", SymbolType.Nonterminal), T = Add("T", SymbolType.Nonterminal), F = Add("F", SymbolType.Nonterminal)
-        Rule(E, E, Plus, T)
-        Rule(E, T)
-        Rule(T, T, Times, F)
-        Rule(T, F)
-        Rule(F, Open, E, Close)
-        Rule(F, Id)
-        BuildTables.StartSymbol = E
-        BuilderApp.State = BuilderApp.BuildState.GrammarReady
+        Assert.True(BuilderApp.AnalyzeGrammar(String.Join(vbCrLf, {
+            """Name"" = 'Expr'",
+            """Start Symbol"" = <E>",
+            """Case Sensitive"" = False",
+            "Identifier = {Letter}{Alphanumeric}*",
+            "Comment Line = '//'",
+            "Comment @= { Advance = Character }",
+            "<E> ::= <E> '+' <T> | <T>",
+            "<T> ::= <T> '*' <F> | <F>",
+            "<F> ::= '(' <E> ')' | Identifier"})))
         Assert.True(LALRBuild.CreateTables())
         Assert.True(DFABuild.CreateTables())
         Assert.Equal(BuilderApp.BuildState.Complete, BuilderApp.State)
@@ -108,11 +85,11 @@ Public Class ExportTests
             Assert.Equal({"3 " & BuildTables.DFACharSet.Count & " 13 1 6 " & BuildTables.DFA.Count & " 12"}, OfType("T"c))
             Assert.Equal({"0 0 False 10"}, OfType("I"c))
             Assert.Equal("Start Symbol <E>", OfType("P"c)(1))
-            Assert.Equal("4 + 1", OfType("S"c)(4))
-            Assert.Equal("9 Comment Line 4", OfType("S"c)(9))
-            Assert.Equal({"0 Comment 8 9 -1 1 0"}, OfType("G"c))
-            Assert.Equal({"0 10 10 4 11", "1 10 11", "2 11 11 5 12", "3 11 12", "4 12 6 10 7", "5 12 3"}, OfType("R"c))
-            Assert.Equal("1 0 3 0 4 0 6", OfType("L"c)(1))
+            Assert.Equal("6 + 1", OfType("S"c)(6))
+            Assert.Equal("5 Comment Line 4", OfType("S"c)(5))
+            Assert.Equal({"0 Comment 4 5 -1 1 0"}, OfType("G"c))
+            Assert.Equal({"0 10 10 6 11", "1 10 11", "2 11 11 7 12", "3 11 12", "4 12 8 10 9", "5 12 2"}, OfType("R"c))
+            Assert.Equal("1 0 3 0 6 0 6", OfType("L"c)(1))
             Assert.Equal(BuildTables.LALR.Count, OfType("L"c).Count)
             For Each State As DFAStateBuild In BuildTables.DFA
                 Assert.Equal(String.Join(" ", {State.TableIndex, If(State.Accept Is Nothing, -1, State.Accept.TableIndex)}.Concat(State.Edges.SelectMany(Function(Edge) {Edge.CharSetIndex, Edge.Target}))), OfType("D"c)(State.TableIndex))
@@ -173,14 +150,14 @@ Public Class ExportTests
             Assert.Equal("Expr", Root.@Name)
             Assert.Equal("<E>", Root.@StartSymbol)
             Assert.Equal(13, Root.<Symbols>.<Symbol>.Count())
-            Assert.Equal("Content", Root.<Symbols>.<Symbol>(4).@Type)
-            Assert.Equal("+", Root.<Symbols>.<Symbol>(4).@Name)
-            Assert.Equal("10 4 11", String.Join(" ", Root.<Productions>.<Production>(0).<Symbol>.Select(Function(Item) Item.@Index)))
+            Assert.Equal("Content", Root.<Symbols>.<Symbol>(6).@Type)
+            Assert.Equal("+", Root.<Symbols>.<Symbol>(6).@Name)
+            Assert.Equal("10 6 11", String.Join(" ", Root.<Productions>.<Production>(0).<Symbol>.Select(Function(Item) Item.@Index)))
             Assert.Equal("<F> ::= '(' <E> ')'", Root.<Productions>.<Production>(4).@Text)
             Assert.Equal("-1", Root.<Groups>.<Group>.Single().@End)
             Assert.Equal(BuildTables.DFA.Count, Root.<DFAStates>.<DFAState>.Count())
             Assert.Equal(BuildTables.DFA.Sum(Function(State) State.Edges.Count), Root...<Edge>.Count())
-            Assert.Equal("0 Accept 0|4 Shift 6", String.Join("|", Root.<LALRStates>.<LALRState>(1).<Action>.Select(Function(Item) Item.@Symbol & " " & Item.@Type & " " & Item.@Value)))
+            Assert.Equal("0 Accept 0|6 Shift 6", String.Join("|", Root.<LALRStates>.<LALRState>(1).<Action>.Select(Function(Item) Item.@Symbol & " " & Item.@Type & " " & Item.@Value)))
             Assert.Equal(BuildTables.DFACharSet.Count, Root.<CharacterSets>.<CharacterSet>.Count())
         Finally
             IO.File.Delete(Path)
@@ -237,11 +214,12 @@ Public Class ExportTests
         Dim Lines As String() = Export.LogText().Split({vbCrLf}, StringSplitOptions.None)
         Assert.Equal("Log", Lines(0))
         Assert.Equal("Severity  Section  Title                Description", Lines(1).Substring(0, 51).TrimEnd())
-        Assert.StartsWith("Details   LALR     LALR Tables Created  12 states, 0 shift-reduce", Lines(3))
-        Assert.StartsWith("Details   DFA      DFA Tables Created", Lines(4))
-        Assert.StartsWith("Warning   Grammar  Unused terminal      The terminal X is not used.  ", Lines(5))
-        Assert.EndsWith("  7", Lines(5))
-        Assert.Equal(Lines(1).IndexOf("Line"), Lines(5).Length - 1)
+        Assert.StartsWith("Details   Grammar  Grammar analyzed     13 symbols", Lines(3))
+        Assert.StartsWith("Details   LALR     LALR Tables Created  12 states, 0 shift-reduce", Lines(4))
+        Assert.StartsWith("Details   DFA      DFA Tables Created", Lines(5))
+        Assert.StartsWith("Warning   Grammar  Unused terminal      The terminal X is not used.  ", Lines(6))
+        Assert.EndsWith("  7", Lines(6))
+        Assert.Equal(Lines(1).IndexOf("Line"), Lines(6).Length - 1)
     End Sub
 
     <Fact>
@@ -255,7 +233,7 @@ Public Class ExportTests
         Assert.StartsWith("' Expr: a parser skeleton", Program)
         Assert.Contains("Public Module ExprGrammar", Program)
         Dim Ids As List(Of String) = SkeletonProgram.SymbolIds()
-        Assert.Equal({"EOF", "Error", "Whitespace", "Identifier", "Plus", "Times", "LParen", "RParen", "Comment", "Comment_Line", "E", "T", "F", "Two_Words", "EqEq", "two_words_15"}, Ids)
+        Assert.Equal({"EOF", "Error", "Identifier", "Whitespace", "Comment", "Comment_Line", "Plus", "Times", "LParen", "RParen", "E", "T", "F", "Two_Words", "EqEq", "two_words_15"}, Ids)
         For Each Item As SymbolBuild In BuildTables.Symbol
             Assert.Contains("        Sym" & Ids(Item.TableIndex) & " = " & Item.TableIndex & "    ' " & Item.Type.ToString() & " " & Item.Text() & vbCrLf, Program)
         Next
@@ -297,8 +275,8 @@ Public Class ExportTests
             "<line> ::= LF", "         | <expr> LF", "         | <expr> EQ <expr> LF", "",
             "<expr> ::= <expr> '+' <term>", "         | <term>", "",
             "<term> ::= NUMBER", "         | '(' <expr> ')'", "         | ''''", "")
-        Assert.Equal(Expected, YACCImport.Convert(Source, "calc"))
-        Assert.Null(YACCImport.Convert("%token A" & vbLf & "%%" & vbLf & "%%" & vbLf & "a : A ;", "none"))
+        Assert.Equal(Expected, YACCImport.ToGrammar(Source, "calc"))
+        Assert.Null(YACCImport.ToGrammar("%token A" & vbLf & "%%" & vbLf & "%%" & vbLf & "a : A ;", "none"))
 
         BuilderUI.GrammarFileName = "old.grm"
         Dim Main As New WindowMain
@@ -310,7 +288,12 @@ Public Class ExportTests
             Assert.True(BuilderUI.GrammarModified)
             Assert.StartsWith(BuilderApp.AppNameVersionTitle() & " - (Untitled) (Modified)", Main.Text)
             Assert.Equal(BuilderApp.BuildState.Start, BuilderApp.State)
-            ' joined at merge: the imported text analyzes cleanly and builds to Complete
+
+            ' The imported grammar builds to Complete with Next alone.
+            For Each Expected In {BuilderApp.BuildState.GrammarReady, BuilderApp.BuildState.LALRReady, BuilderApp.BuildState.Complete}
+                Main.btnContinue.PerformClick()
+                Assert.Equal(Expected, BuilderApp.State)
+            Next
         Finally
             BuilderUI.GrammarModified = False
             Main.Close()
