@@ -2588,7 +2588,8 @@ Partial Public Class CodeBox
             Return m_DefaultStyle.ForeColor
         End Get
         Set(ByVal Value As System.Drawing.Color)
-            m_DefaultStyle.ForeColor = Value
+            ' A new style, since a cached line image is drawn again only when its styles differ.
+            m_DefaultStyle = New TextStyle(Value, m_DefaultStyle.BackColor)
         End Set
     End Property
     Public Property TextBackColor() As System.Drawing.Color
@@ -2596,7 +2597,7 @@ Partial Public Class CodeBox
             Return m_DefaultStyle.BackColor
         End Get
         Set(ByVal Value As System.Drawing.Color)
-            m_DefaultStyle.BackColor = Value
+            m_DefaultStyle = New TextStyle(m_DefaultStyle.ForeColor, Value)
         End Set
     End Property
     Public Property LineNumberForeColor() As System.Drawing.Color

@@ -56,7 +56,8 @@ Public Class WindowGrammar
 #Region "Control Handlers"
 
     Private Sub WindowGrammar_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        LoadKeywords(ColorScheme.BuiltIn())
+        ColorScheme.Current.ColorEditor(txtGrammar)
+        LoadKeywords(ColorScheme.Current)
         UpdateWindowTitle()
     End Sub
 

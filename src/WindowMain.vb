@@ -105,4 +105,153 @@ Partial Public Class WindowMain
         RefreshControls()
     End Sub
 
+#Region "New Grammar Wizard"
+
+    Private Sub menuFileNewWizard_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuFileNewWizard.Click, tsbFileNewWizard.Click
+        Using Wizard As New WindowGrammarWizard
+            If Wizard.ShowDialog(Me) = DialogResult.OK Then NewGrammarFromWizard(Wizard)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Puts the wizard's grammar into the editor as a new, unsaved grammar, after the save-first
+    ''' question; the build starts again from its first step.
+    ''' </summary>
+    Friend Sub NewGrammarFromWizard(ByVal Wizard As WindowGrammarWizard)
+        If Not SaveFirst() Then Return
+        BuilderUI.frmGrammar.txtGrammar.Text = Wizard.GrammarText()
+        BuilderApp.ResetBuild()
+        BuilderUI.GrammarFileName = ""
+        BuilderUI.GrammarModified = True
+        UpdateWindowTitle()
+    End Sub
+
+    ''' <summary>
+    ''' Asks whether to save a modified grammar before it is replaced: False when the user cancels.
+    ''' </summary>
+    Private Function SaveFirst() As Boolean
+        If Not BuilderUI.GrammarModified Then Return True
+        Select Case MessageBox.Show("Save the changes to the grammar first?", BuilderApp.AppName(), MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
+            Case DialogResult.Cancel
+                Return False
+            Case DialogResult.Yes
+                Dim Name As String = BuilderUI.GrammarFileName
+                If Name = "" Then
+                    Using Dialog As New SaveFileDialog
+                        Dialog.Filter = "Grammar files (*.grm)|*.grm|All files (*.*)|*.*"
+                        If Dialog.ShowDialog(Me) <> DialogResult.OK Then Return False
+                        Name = Dialog.FileName
+                    End Using
+                End If
+                IO.File.WriteAllText(Name, BuilderUI.frmGrammar.txtGrammar.Text)
+        End Select
+        Return True
+    End Function
+
+#End Region
+
+#Region "Tools"
+
+    Private Sub menuToolsOptions_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuToolsOptions.Click
+        Using Options As New WindowColorScheme
+            Options.ShowDialog(Me)
+        End Using
+    End Sub
+
+#End Region
+
+#Region "Window"
+
+    Private Sub menuWindowCascade_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowCascade.Click
+        LayoutMdi(MdiLayout.Cascade)
+    End Sub
+
+#End Region
+
+#Region "Help"
+
+    ''' <summary>
+    ''' Opens the address in the system browser. Mono's Process.Start(url) finds no browser, so on
+    ''' Unix the address goes to xdg-open.
+    ''' </summary>
+    Private Sub OpenAddress(ByVal Address As String)
+        Try
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                Process.Start("xdg-open", """" & Address & """")
+            Else
+                Process.Start(Address)
+            End If
+        Catch ex As Exception
+            MessageBox.Show("The page could not be opened: " & Address & vbCrLf & ex.Message, BuilderApp.AppName(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End Try
+    End Sub
+
+    Private Sub menuHelpDocumentation_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuHelpDocumentation.Click, tsbHelp.Click
+        OpenAddress(My.Settings.DocumentationAddress)
+    End Sub
+
+    Private Sub menuHelpHomepage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuHelpHomepage.Click, tsbHomePage.Click
+        OpenAddress(My.Settings.HomepageAddress)
+    End Sub
+
+    Private Sub menuHelpRevisions_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuHelpRevisions.Click
+        OpenAddress(My.Settings.RevisionsAddress)
+    End Sub
+
+    Private Sub menuHelpLinkACM_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuHelpLinkACM.Click
+        OpenAddress(My.Settings.LinkACMAddress)
+    End Sub
+
+    Private Sub menuHelpLinkUnicode_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuHelpLinkUnicode.Click
+        OpenAddress(My.Settings.LinkUnicodeAddress)
+    End Sub
+
+    Private Sub menuHelpLinkSacState_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuHelpLinkSacState.Click
+        OpenAddress(My.Settings.LinkSacStateAddress)
+    End Sub
+
+    Private Sub menuHelpCheckForUpdates_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuHelpCheckForUpdates.Click
+        Cursor = Cursors.WaitCursor
+        Dim Verdict As String = UpdateVerdict(My.Settings.VersionAddress)
+        Cursor = Cursors.Default
+        MessageBox.Show(Verdict, "Check for Updates", MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    ''' <summary>
+    ''' Reads the newest version number from the address and says whether this program's version
+    ''' (major.minor.build) is the newest, newer or behind; an address that cannot be read is said so.
+    ''' </summary>
+    Friend Function UpdateVerdict(ByVal Address As String) As String
+        Dim Reply As String
+        Try
+            Dim Request As Net.WebRequest = Net.WebRequest.Create(Address)
+            Request.Timeout = 10000
+            Using Response As Net.WebResponse = Request.GetResponse(), Reader As New IO.StreamReader(Response.GetResponseStream())
+                Reply = Reader.ReadToEnd.Trim
+            End Using
+        Catch ex As Exception
+            Return "The update address could not be reached: " & Address & vbCrLf & ex.Message
+        End Try
+
+        Dim Newest As Version = Nothing
+        If Not Version.TryParse(Reply, Newest) Then Return "The update address gave no version number: " & Address
+        Newest = New Version(Newest.Major, Newest.Minor, Math.Max(Newest.Build, 0))
+        Dim Own As Version = Version.Parse(BuilderApp.AppVersion())
+        If Own < Newest Then
+            Return "Version " & Newest.ToString & " is available. This is version " & Own.ToString & "."
+        ElseIf Own = Newest Then
+            Return "This is the newest version, " & Own.ToString & "."
+        Else
+            Return "This version, " & Own.ToString & ", is newer than the newest published one, " & Newest.ToString & "."
+        End If
+    End Function
+
+    Private Sub menuHelpAbout_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuHelpAbout.Click
+        Using About As New WindowAbout
+            About.ShowDialog(Me)
+        End Using
+    End Sub
+
+#End Region
+
 End Class

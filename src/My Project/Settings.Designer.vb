@@ -68,6 +68,92 @@ Namespace My
                 Me("RecentTests") = value
             End Set
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8725/documentation.html")> _
+        Public ReadOnly Property DocumentationAddress() As String
+            Get
+                Return CType(Me("DocumentationAddress"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8725/index.html")> _
+        Public ReadOnly Property HomepageAddress() As String
+            Get
+                Return CType(Me("HomepageAddress"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8725/revisions.html")> _
+        Public ReadOnly Property RevisionsAddress() As String
+            Get
+                Return CType(Me("RevisionsAddress"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8725/version.txt")> _
+        Public ReadOnly Property VersionAddress() As String
+            Get
+                Return CType(Me("VersionAddress"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://www.acm.org/")> _
+        Public ReadOnly Property LinkACMAddress() As String
+            Get
+                Return CType(Me("LinkACMAddress"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://home.unicode.org/")> _
+        Public ReadOnly Property LinkUnicodeAddress() As String
+            Get
+                Return CType(Me("LinkUnicodeAddress"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://www.csus.edu/")> _
+        Public ReadOnly Property LinkSacStateAddress() As String
+            Get
+                Return CType(Me("LinkSacStateAddress"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("Default")> _
+        Public Property ColorSchemeName() As String
+            Get
+                Return CType(Me("ColorSchemeName"), String)
+            End Get
+            Set(ByVal value As String)
+                Me("ColorSchemeName") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Property ColorSchemes() As Global.System.Collections.Specialized.StringCollection
+            Get
+                Return CType(Me("ColorSchemes"), Global.System.Collections.Specialized.StringCollection)
+            End Get
+            Set(ByVal value As Global.System.Collections.Specialized.StringCollection)
+                Me("ColorSchemes") = value
+            End Set
+        End Property
     End Class
 End Namespace
 
