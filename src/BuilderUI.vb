@@ -47,11 +47,15 @@ Module BuilderUI
 
     ''' <summary>
     ''' Opens a tool window: creates it when it is not open (or was closed) as an MDI child of the
-    ''' main window, fills it from the tables and brings it to the front.
+    ''' main window in the current scheme's colours, fills it from the tables and brings it to the
+    ''' front.
     ''' </summary>
     Public Function ShowWindow(Of T As {Form, IUpdateForm, New})(ByRef Window As T) As T
         If Window Is Nothing OrElse Window.IsDisposed Then Window = New T
-        If Window.MdiParent Is Nothing Then Window.MdiParent = frmMain
+        If Window.MdiParent Is Nothing Then
+            Window.MdiParent = frmMain
+            ColorScheme.Current.ColorTables(Window)
+        End If
         Window.Show()
         Window.UpdateData()
         Window.BringToFront()

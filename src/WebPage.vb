@@ -10,7 +10,7 @@ Module WebPage
     ''' The colour scheme the page is styled by.
     ''' </summary>
     Private Function PageScheme() As ColorScheme
-        Return ColorScheme.BuiltIn() ' joined at merge: the current colour scheme and its webpage colours
+        Return ColorScheme.Current
     End Function
 
     ''' <summary>
@@ -24,14 +24,15 @@ Module WebPage
         Page.Append("<!DOCTYPE html>" & vbCrLf)
         Page.Append("<html><head><meta charset=""utf-8""/><title>" & Title & "</title>" & vbCrLf)
         Page.Append("<style>" & vbCrLf)
-        Page.Append("body { font-family: Arial, sans-serif; background: #FFFFFF; color: #000000; }" & vbCrLf)
+        Page.Append("body { font-family: Arial, sans-serif; background: " & CSSColor(Scheme("PageBack")) & "; color: #000000; }" & vbCrLf)
+        Page.Append("h1 { color: " & CSSColor(Scheme("PageTitleText")) & "; background: " & CSSColor(Scheme("PageHeaderBack")) & "; border: 2px solid " & CSSColor(Scheme("PageHeaderBorder")) & "; padding: 4px; }" & vbCrLf)
+        Page.Append("h2 { color: " & CSSColor(Scheme("PageSectionText")) & "; background: " & CSSColor(Scheme("PageHeaderBack")) & "; padding: 2px 4px; }" & vbCrLf)
         Page.Append(".grammar { font-family: 'Courier New', monospace; font-size: 10pt; border: 1px solid #C0C0C0; padding: 8px; }" & vbCrLf)
         Page.Append("table { border-collapse: collapse; margin-bottom: 16px; }" & vbCrLf)
-        Page.Append("th { background: #E0E0E0; text-align: left; }" & vbCrLf)
+        Page.Append("th { color: " & CSSColor(Scheme("PageColumnText")) & "; background: " & CSSColor(Scheme("PageColumnBack")) & "; text-align: left; }" & vbCrLf)
         Page.Append("th, td { border: 1px solid #C0C0C0; padding: 2px 8px; font-family: 'Courier New', monospace; font-size: 10pt; }" & vbCrLf)
         For Each Name As String In Scheme.Names()
-            Dim Color As Color = Scheme(Name)
-            Page.Append(".g" & Name & " { color: #" & Color.R.ToString("X2") & Color.G.ToString("X2") & Color.B.ToString("X2") & "; }" & vbCrLf)
+            Page.Append(".g" & Name & " { color: " & CSSColor(Scheme(Name)) & "; }" & vbCrLf)
         Next
         Page.Append("</style></head><body>" & vbCrLf)
         Page.Append("<h1>" & Title & "</h1>" & vbCrLf)
@@ -50,6 +51,10 @@ Module WebPage
         Next
         Page.Append("</body></html>" & vbCrLf)
         Return Page.ToString()
+    End Function
+
+    Private Function CSSColor(ByVal Color As Color) As String
+        Return "#" & Color.R.ToString("X2") & Color.G.ToString("X2") & Color.B.ToString("X2")
     End Function
 
 End Module
