@@ -3447,6 +3447,8 @@ Partial Public Class CodeBox
         i = 0
         If AllowMethodEdit() Then
             ret = 0
+            ' All means the whole text, wherever the last search stopped.
+            m_FindPos = New TextPosition(0, 0)
             Do
                 ' CInt(True) is -1 and CInt(False) is 0, so the loop continues while FindNext
                 ' succeeds.

@@ -103,6 +103,394 @@ Partial Public Class WindowMain
 
         UpdateWindowTitle()
         RefreshControls()
+        ShowRecentGrammars()
     End Sub
+
+#Region "File"
+
+    Private Const GrammarFilter As String = "Grammar Files (*.grm)|*.grm|All Files (*.*)|*.*"
+
+    ''' <summary>
+    ''' Prints the grammar's text; Page Setup edits its page settings, which the next Print uses.
+    ''' </summary>
+    Friend WithEvents GrammarDocument As New Printing.PrintDocument
+    Private PrintLines() As String = {}
+    Private PrintNext As Integer
+
+    ''' <summary>
+    ''' Asks whether to save a modified grammar before it is replaced or the program ends. True
+    ''' means go on: the grammar is unmodified, or the user said No, or said Yes and it was saved.
+    ''' </summary>
+    Friend Function ConfirmDiscardGrammar() As Boolean
+        If Not GrammarModified Then Return True
+        Return ConfirmDiscardGrammar(MessageBox.Show("Save the changes to " & _
+            IIf(GrammarFileName = "", "the untitled grammar", GrammarFileName) & "?", BuilderApp.AppName(), _
+            MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question))
+    End Function
+
+    ''' <summary>
+    ''' The decision of ConfirmDiscardGrammar once the user has answered: Yes saves (and a save
+    ''' that is cancelled or fails stops), No goes on, Cancel stops.
+    ''' </summary>
+    Friend Function ConfirmDiscardGrammar(ByVal Answer As DialogResult) As Boolean
+        Select Case Answer
+            Case DialogResult.Yes : Return SaveGrammar(False)
+            Case DialogResult.No : Return True
+            Case Else : Return False
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' Shows a grammar that has just replaced the editor's text: cursor at the top, the name in the
+    ''' title, unmodified, and the build back on its first step.
+    ''' </summary>
+    Private Sub ShowReplacedGrammar(ByVal Path As String)
+        frmGrammar.Show()
+        frmGrammar.txtGrammar.ClearHighlight()
+        frmGrammar.txtGrammar.GoToLine(0)
+        GrammarFileName = Path
+        GrammarModified = False
+        UpdateWindowTitle()
+        BuilderApp.ResetBuild()
+    End Sub
+
+    Friend Sub NewGrammar()
+        frmGrammar.txtGrammar.Text = ""
+        ShowReplacedGrammar("")
+    End Sub
+
+    ''' <summary>
+    ''' Reads the file into the editor and puts it first in the recent list. False when it is
+    ''' missing or cannot be read; a file that cannot be read leaves an empty, untitled grammar.
+    ''' </summary>
+    Friend Function OpenGrammar(ByVal Path As String) As Boolean
+        If Not IO.File.Exists(Path) Then Return False
+        Dim Opened As Boolean = frmGrammar.txtGrammar.OpenFile(Path)
+        ShowReplacedGrammar(IIf(Opened, Path, ""))
+        If Opened Then AddRecentGrammar(Path)
+        Return Opened
+    End Function
+
+    Private Sub OpenGrammarOrSay(ByVal Path As String)
+        If Not OpenGrammar(Path) Then
+            MessageBox.Show("The grammar file " & Path & " could not be opened.", BuilderApp.AppName(), MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes the editor's text to Path, which becomes the grammar's name, first in the recent
+    ''' list. False when the file cannot be written.
+    ''' </summary>
+    Friend Function SaveGrammarAs(ByVal Path As String) As Boolean
+        If Not frmGrammar.txtGrammar.SaveFile(Path) Then Return False
+        GrammarFileName = Path
+        GrammarModified = False
+        UpdateWindowTitle()
+        AddRecentGrammar(Path)
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Saves under the grammar's name, asking for one when AskName is set or the grammar has none.
+    ''' False when the user cancels or the file cannot be written.
+    ''' </summary>
+    Friend Function SaveGrammar(ByVal AskName As Boolean) As Boolean
+        Dim Path As String = GrammarFileName
+        If AskName Or Path = "" Then
+            Using Dialog As New SaveFileDialog
+                Dialog.Filter = GrammarFilter
+                Dialog.DefaultExt = "grm"
+                If Path <> "" Then Dialog.FileName = Path
+                If Dialog.ShowDialog(Me) <> DialogResult.OK Then Return False
+                Path = Dialog.FileName
+            End Using
+        End If
+        If SaveGrammarAs(Path) Then Return True
+        MessageBox.Show("The grammar could not be written to " & Path & ".", BuilderApp.AppName(), MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Return False
+    End Function
+
+    Private Sub menuFileNew_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuFileNew.Click, tsbFileNew.Click
+        If ConfirmDiscardGrammar() Then NewGrammar()
+    End Sub
+
+    Private Sub menuFileOpen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuFileOpen.Click, tsbFileOpen.Click
+        If Not ConfirmDiscardGrammar() Then Return
+        Using Dialog As New OpenFileDialog
+            Dialog.Filter = GrammarFilter
+            If Dialog.ShowDialog(Me) = DialogResult.OK Then OpenGrammarOrSay(Dialog.FileName)
+        End Using
+    End Sub
+
+    Private Sub menuFileSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuFileSave.Click, tsbFileSave.Click
+        SaveGrammar(False)
+    End Sub
+
+    Private Sub menuFileSaveAs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuFileSaveAs.Click
+        SaveGrammar(True)
+    End Sub
+
+    Private Sub WindowMain_DragEnter(ByVal sender As Object, ByVal e As DragEventArgs) Handles Me.DragEnter
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy
+    End Sub
+
+    ''' <summary>
+    ''' A file dropped on the main window is opened as the grammar.
+    ''' </summary>
+    Private Sub WindowMain_DragDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles Me.DragDrop
+        Dim Files() As String = e.Data.GetData(DataFormats.FileDrop)
+        If Files IsNot Nothing AndAlso Files.Length > 0 AndAlso ConfirmDiscardGrammar() Then OpenGrammarOrSay(Files(0))
+    End Sub
+
+    Private Sub menuFileExit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuFileExit.Click
+        Close()
+    End Sub
+
+    Private Sub WindowMain_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        If Not ConfirmDiscardGrammar() Then e.Cancel = True
+    End Sub
+
+    Private Function RecentGrammarSlots() As ToolStripMenuItem()
+        Return New ToolStripMenuItem() {menuFileMRU0, menuFileMRU1, menuFileMRU2, menuFileMRU3, menuFileMRU4}
+    End Function
+
+    Private Sub ShowRecentGrammars()
+        RecentFiles.Show(My.Settings.RecentGrammars, RecentGrammarSlots(), menuFileMRUClear)
+    End Sub
+
+    Private Sub AddRecentGrammar(ByVal Path As String)
+        My.Settings.RecentGrammars = RecentFiles.Add(My.Settings.RecentGrammars, IO.Path.GetFullPath(Path))
+        ShowRecentGrammars()
+    End Sub
+
+    ''' <summary>
+    ''' Asks before a recent-file list is emptied.
+    ''' </summary>
+    Friend Function ConfirmClearRecent() As Boolean
+        Return MessageBox.Show("Clear the list of recent files?", BuilderApp.AppName(), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes
+    End Function
+
+    Private Sub menuFileMRU_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuFileMRU0.Click, menuFileMRU1.Click, menuFileMRU2.Click, menuFileMRU3.Click, menuFileMRU4.Click
+        If ConfirmDiscardGrammar() Then OpenGrammarOrSay(CType(sender, ToolStripItem).Tag)
+    End Sub
+
+    Private Sub menuFileMRUClear_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuFileMRUClear.Click
+        If ConfirmClearRecent() Then
+            My.Settings.RecentGrammars = New Specialized.StringCollection
+            ShowRecentGrammars()
+        End If
+    End Sub
+
+    Private Sub menuFilePrint_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuFilePrint.Click, tsbFilePrint.Click
+        GrammarDocument.DocumentName = IIf(GrammarFileName = "", "(Untitled)", FileUtility.GetFileName(GrammarFileName))
+        MainPrintDialog.Document = GrammarDocument
+        If MainPrintDialog.ShowDialog(Me) = DialogResult.OK Then GrammarDocument.Print()
+    End Sub
+
+    ''' <summary>
+    ''' The dialog edits the print document's own page settings, so the next Print uses them.
+    ''' </summary>
+    Private Sub menuFilePageSetup_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuFilePageSetup.Click
+        Using Dialog As New PageSetupDialog
+            Dialog.Document = GrammarDocument
+            Dialog.ShowDialog(Me)
+        End Using
+    End Sub
+
+    Private Sub GrammarDocument_BeginPrint(ByVal sender As Object, ByVal e As Printing.PrintEventArgs) Handles GrammarDocument.BeginPrint
+        With frmGrammar.txtGrammar
+            ReDim PrintLines(.LineCount - 1)
+            For i As Integer = 0 To .LineCount - 1
+                PrintLines(i) = .Line(i)
+            Next
+        End With
+        PrintNext = 0
+    End Sub
+
+    ''' <summary>
+    ''' One page of the grammar: as many lines as fit between the margins (at least one), each cut
+    ''' at the right margin. The page is laid out in points, and the font sized in them: Mono's
+    ''' printer drawing takes every unit for a point and would size a font in points by the screen,
+    ''' so only this way do Mono and .NET print the same page. The margins are taken off the paper
+    ''' here because Mono's MarginBounds is wrong for landscape pages.
+    ''' </summary>
+    Private Sub GrammarDocument_PrintPage(ByVal sender As Object, ByVal e As Printing.PrintPageEventArgs) Handles GrammarDocument.PrintPage
+        Dim Area As RectangleF
+        With e.PageSettings
+            Dim PaperWidth As Integer = IIf(.Landscape, .PaperSize.Height, .PaperSize.Width)
+            Dim PaperHeight As Integer = IIf(.Landscape, .PaperSize.Width, .PaperSize.Height)
+            Area = New RectangleF(.Margins.Left * 0.72!, .Margins.Top * 0.72!, _
+                (PaperWidth - .Margins.Left - .Margins.Right) * 0.72!, (PaperHeight - .Margins.Top - .Margins.Bottom) * 0.72!)
+        End With
+        Dim Y As Single = Area.Top
+        e.Graphics.PageUnit = GraphicsUnit.Point
+        e.Graphics.SetClip(Area)
+        Using PrintFont As New Font("Courier New", 10, FontStyle.Regular, GraphicsUnit.World)
+            Dim Height As Single = PrintFont.Size * 1.2!
+            Do While PrintNext < PrintLines.Length AndAlso (Y = Area.Top OrElse Y + Height <= Area.Bottom)
+                e.Graphics.DrawString(PrintLines(PrintNext), PrintFont, Brushes.Black, Area.Left, Y)
+                Y += Height
+                PrintNext += 1
+            Loop
+        End Using
+        e.HasMorePages = PrintNext < PrintLines.Length
+    End Sub
+
+#End Region
+
+#Region "Edit"
+
+    ''' <summary>
+    ''' The CodeBox that has the focus in the active window (the grammar's or the test input's),
+    ''' else the grammar's.
+    ''' </summary>
+    Friend Function FocusedEditor() As CodeBox
+        Dim Found As CodeBox = Nothing
+        If ActiveMdiChild IsNot Nothing Then Found = FocusedCodeBox(ActiveMdiChild)
+        Return If(Found, frmGrammar.txtGrammar)
+    End Function
+
+    Private Shared Function FocusedCodeBox(ByVal Parent As Control) As CodeBox
+        For Each Child As Control In Parent.Controls
+            If TypeOf Child Is CodeBox AndAlso Child.ContainsFocus Then Return Child
+            Dim Found As CodeBox = FocusedCodeBox(Child)
+            If Found IsNot Nothing Then Return Found
+        Next
+        Return Nothing
+    End Function
+
+    Private Sub menuEditUndo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuEditUndo.Click, tsbEditUndo.Click
+        FocusedEditor().Undo()
+    End Sub
+
+    Private Sub menuEditRedo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuEditRedo.Click, tsbEditRedo.Click
+        FocusedEditor().Redo()
+    End Sub
+
+    Private Sub menuEditCut_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuEditCut.Click, tsbEditCut.Click
+        FocusedEditor().Cut()
+    End Sub
+
+    Private Sub menuEditCopy_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuEditCopy.Click, tsbEditCopy.Click
+        FocusedEditor().Copy()
+    End Sub
+
+    Private Sub menuEditPaste_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuEditPaste.Click, tsbEditPaste.Click
+        FocusedEditor().Paste()
+    End Sub
+
+    Private Sub menuEditDelete_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuEditDelete.Click, tsbEditDelete.Click
+        FocusedEditor().Delete()
+    End Sub
+
+    Private Sub menuEditSelectAll_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuEditSelectAll.Click
+        FocusedEditor().SelectAll()
+    End Sub
+
+    Private Sub menuEditIndent_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuEditIndent.Click, tsbGrammarIndent.Click
+        frmGrammar.txtGrammar.Indent()
+    End Sub
+
+    Private Sub menuEditUnindent_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuEditUnindent.Click, tsbGrammarUnindent.Click
+        frmGrammar.txtGrammar.Unindent()
+    End Sub
+
+    Private Sub menuEditComment_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuEditComment.Click, tsbGrammarComment.Click
+        frmGrammar.txtGrammar.PrefixAdd("!")
+    End Sub
+
+    Private Sub menuEditUncomment_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuEditUncomment.Click, tsbGrammarUncomment.Click
+        frmGrammar.txtGrammar.PrefixRemove("!")
+    End Sub
+
+    ''' <summary>
+    ''' Aligns the selected grammar lines (or the cursor's line) as GrammarLayout.AutoAlign does, as
+    ''' one edit that Undo takes back. A selection ending at the start of a line leaves that line out.
+    ''' </summary>
+    Private Sub menuEditAutoAlign_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuEditAutoAlign.Click, tsbGrammarAutoAlign.Click
+        With frmGrammar.txtGrammar
+            Dim First As Integer = .CursorPosition.Line, Last As Integer = First
+            If .HasSelection Then
+                First = .SelectionStart.Line
+                Last = .SelectionEnd.Line
+                If Last > First And .SelectionEnd.Column = 0 Then Last -= 1
+            End If
+            Dim Lines(Last - First) As String
+            For i As Integer = 0 To Last - First
+                Lines(i) = .Line(First + i)
+            Next
+            Dim Aligned() As String = GrammarLayout.AutoAlign(Lines)
+            If Not Aligned.SequenceEqual(Lines) Then
+                .HighlightRange(First, 0, Last, Lines(Last - First).Length)
+                .FindReplace(String.Join(vbCrLf, Aligned))
+                .ClearHighlight()
+            End If
+        End With
+    End Sub
+
+#End Region
+
+#Region "Search"
+
+    ''' <summary>
+    ''' Shows the search dialog of that kind over the main window, creating it when none is open.
+    ''' </summary>
+    Private Sub ShowSearchDialog(Of T As {Form, New})()
+        Dim Dialog As Form = OwnedForms.OfType(Of T).FirstOrDefault(Function(f) Not f.IsDisposed)
+        If Dialog Is Nothing Then
+            Dialog = New T
+            Dialog.Show(Me)
+        Else
+            Dialog.Activate()
+        End If
+    End Sub
+
+    Private Sub menuSearchFind_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuSearchFind.Click, tsbSearchFind.Click
+        ShowSearchDialog(Of WindowFind)()
+    End Sub
+
+    Private Sub menuSearchReplace_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuSearchReplace.Click, tsbSearchReplace.Click
+        ShowSearchDialog(Of WindowReplace)()
+    End Sub
+
+    ''' <summary>
+    ''' Moves the grammar's cursor to the line of that number, as the editor's margin numbers them
+    ''' (from 0). False, and no move, for anything that is not the number of a line.
+    ''' </summary>
+    Friend Function GoToGrammarLine(ByVal Answer As String) As Boolean
+        Dim Index As Integer
+        With frmGrammar.txtGrammar
+            If Not Integer.TryParse(Answer.Trim, Index) OrElse Index < 0 OrElse Index >= .LineCount Then Return False
+            .GoToLine(Index)
+            .Focus()
+        End With
+        Return True
+    End Function
+
+    Private Sub menuSearchGoToLine_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuSearchGoToLine.Click, tsbSearchGoto.Click
+        Dim Last As Integer = frmGrammar.txtGrammar.LineCount - 1
+        Dim Answer As String = InputBox("Line number (0 to " & Last & "):", "Go To Line", CStr(frmGrammar.txtGrammar.CursorPosition.Line))
+        If Answer <> "" AndAlso Not GoToGrammarLine(Answer) Then
+            MessageBox.Show("There is no line " & Answer & ": the lines are numbered 0 to " & Last & ".", "Go To Line", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End If
+    End Sub
+
+    Private Sub menuSearchBookmarkToggle_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuSearchBookmarkToggle.Click, tsbBookmarkToggle.Click
+        frmGrammar.txtGrammar.ToggleBookmark()
+    End Sub
+
+    Private Sub menuSearchBookmarkPrevious_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuSearchBookmarkPrevious.Click, tsbBookmarkPrevious.Click
+        frmGrammar.txtGrammar.GoToPreviousBookmark()
+    End Sub
+
+    Private Sub menuSearchBookmarkNext_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuSearchBookmarkNext.Click, tsbBookmarkNext.Click
+        frmGrammar.txtGrammar.GoToNextBookmark()
+    End Sub
+
+    Private Sub menuSearchBookmarksClear_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuSearchBookmarksClear.Click, tsbBookmarkClear.Click
+        frmGrammar.txtGrammar.ClearBookmarks()
+    End Sub
+
+#End Region
 
 End Class
