@@ -307,34 +307,44 @@ Partial Public Class WindowMain
         PrintNext = 0
     End Sub
 
-    ''' <summary>
-    ''' One page of the grammar: as many lines as fit between the margins (at least one), each cut
-    ''' at the right margin. The page is laid out in points, and the font sized in them: Mono's
-    ''' printer drawing takes every unit for a point and would size a font in points by the screen,
-    ''' so only this way do Mono and .NET print the same page. The margins are taken off the paper
-    ''' here because Mono's MarginBounds is wrong for landscape pages.
-    ''' </summary>
     Private Sub GrammarDocument_PrintPage(ByVal sender As Object, ByVal e As Printing.PrintPageEventArgs) Handles GrammarDocument.PrintPage
-        Dim Area As RectangleF
         With e.PageSettings
-            Dim PaperWidth As Integer = IIf(.Landscape, .PaperSize.Height, .PaperSize.Width)
-            Dim PaperHeight As Integer = IIf(.Landscape, .PaperSize.Width, .PaperSize.Height)
-            Area = New RectangleF(.Margins.Left * 0.72!, .Margins.Top * 0.72!, _
-                (PaperWidth - .Margins.Left - .Margins.Right) * 0.72!, (PaperHeight - .Margins.Top - .Margins.Bottom) * 0.72!)
+            e.HasMorePages = PrintGrammarPage(e.Graphics, PrintArea(.PaperSize, .Landscape, .Margins))
         End With
+    End Sub
+
+    ''' <summary>
+    ''' The area within the margins, in points, of the paper (sized in hundredths of an inch) turned
+    ''' for landscape. Mono's MarginBounds is wrong for landscape pages, so it is worked out here.
+    ''' </summary>
+    Friend Shared Function PrintArea(ByVal Paper As Printing.PaperSize, ByVal Landscape As Boolean, ByVal Margins As Printing.Margins) As RectangleF
+        Dim Width As Integer = IIf(Landscape, Paper.Height, Paper.Width)
+        Dim Height As Integer = IIf(Landscape, Paper.Width, Paper.Height)
+        Return New RectangleF(Margins.Left * 0.72!, Margins.Top * 0.72!, _
+            (Width - Margins.Left - Margins.Right) * 0.72!, (Height - Margins.Top - Margins.Bottom) * 0.72!)
+    End Function
+
+    ''' <summary>
+    ''' Prints the next page of the grammar in Area (in points): as many lines as fit (at least
+    ''' one), each cut at the right margin. True while lines are left for another page. The page is
+    ''' laid out in points, and the font sized in them: Mono's printer drawing takes every unit for
+    ''' a point and would size a font in points by the screen, so only this way do Mono and .NET
+    ''' print the same page.
+    ''' </summary>
+    Friend Function PrintGrammarPage(ByVal Page As Graphics, ByVal Area As RectangleF) As Boolean
         Dim Y As Single = Area.Top
-        e.Graphics.PageUnit = GraphicsUnit.Point
-        e.Graphics.SetClip(Area)
+        Page.PageUnit = GraphicsUnit.Point
+        Page.SetClip(Area)
         Using PrintFont As New Font("Courier New", 10, FontStyle.Regular, GraphicsUnit.World)
             Dim Height As Single = PrintFont.Size * 1.2!
             Do While PrintNext < PrintLines.Length AndAlso (Y = Area.Top OrElse Y + Height <= Area.Bottom)
-                e.Graphics.DrawString(PrintLines(PrintNext), PrintFont, Brushes.Black, Area.Left, Y)
+                Page.DrawString(PrintLines(PrintNext), PrintFont, Brushes.Black, Area.Left, Y)
                 Y += Height
                 PrintNext += 1
             Loop
         End Using
-        e.HasMorePages = PrintNext < PrintLines.Length
-    End Sub
+        Return PrintNext < PrintLines.Length
+    End Function
 
 #End Region
 

@@ -266,37 +266,28 @@ Public Class FileEditSearchTests
     End Sub
 
     ''' <summary>
-    ''' The pages a print of the grammar takes, drawn on a bitmap through the document's handlers.
+    ''' The pages a print of the grammar takes on Letter paper with one-inch margins, drawn on a
+    ''' bitmap.
     ''' </summary>
-    Private Function PrintedPages() As Integer
-        Dim Document As PrintDocument = Main.GrammarDocument
-        Dim Count As Integer = 0
-        Dim Handler = Function(Name As String) GetType(WindowMain).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance)
+    Private Function PrintedPages(ByVal Landscape As Boolean) As Integer
+        Dim Area As Drawing.RectangleF = WindowMain.PrintArea(New PaperSize("Letter", 850, 1100), Landscape, New Margins(100, 100, 100, 100))
+        Dim Count As Integer = 1
+        GetType(WindowMain).GetMethod("GrammarDocument_BeginPrint", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main, New Object() {Main.GrammarDocument, New PrintEventArgs()})
         Using Page As New Drawing.Bitmap(100, 100), Canvas As Drawing.Graphics = Drawing.Graphics.FromImage(Page)
-            Handler("GrammarDocument_BeginPrint").Invoke(Main, New Object() {Document, New PrintEventArgs()})
-            Dim PageArgs As PrintPageEventArgs
-            Do
-                PageArgs = New PrintPageEventArgs(Canvas, Drawing.Rectangle.Empty, Drawing.Rectangle.Empty, Document.DefaultPageSettings)
-                Handler("GrammarDocument_PrintPage").Invoke(Main, New Object() {Document, PageArgs})
+            Do While Main.PrintGrammarPage(Canvas, Area)
                 Count += 1
-            Loop While PageArgs.HasMorePages
+            Loop
         End Using
         Return Count
     End Function
 
     <Fact>
-    Public Sub PrintingSpreadsTheGrammarOverPagesSetUpByPageSetup()
+    Public Sub PrintingSpreadsTheGrammarOverPagesOfTheSetUpSize()
         Grammar().Text = String.Join(vbCr, Enumerable.Range(0, 130).Select(Function(i) "<A> ::= 'line " & i & "'"))
 
-        ' Letter with one-inch margins holds 54 lines of 12 points; landscape holds 39.
-        With Main.GrammarDocument.DefaultPageSettings
-            .PaperSize = New PaperSize("Letter", 850, 1100)
-            .Margins = New Margins(100, 100, 100, 100)
-            .Landscape = False
-            Assert.Equal(3, PrintedPages())
-            .Landscape = True
-            Assert.Equal(4, PrintedPages())
-        End With
+        ' Letter with one-inch margins holds 54 lines of 12 points upright, 39 in landscape.
+        Assert.Equal(3, PrintedPages(False))
+        Assert.Equal(4, PrintedPages(True))
     End Sub
 
 End Class
