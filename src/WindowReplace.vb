@@ -28,7 +28,7 @@ Partial Class WindowReplace
         If e.KeyCode = Keys.Escape Then Close()
     End Sub
 
-    Private Sub txtFind_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFind.TextChanged, chkCaseSensitive.CheckedChanged
+    Private Sub Search_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFind.TextChanged, chkCaseSensitive.CheckedChanged
         m_Found = False
     End Sub
 
