@@ -283,7 +283,7 @@ Public Class ExportTests
         Main.Show()
         Try
             BuilderApp.State = BuilderApp.BuildState.Complete
-            Main.ShowImportedGrammar(Expected)
+            Main.ShowNewGrammar(Expected)
             Assert.Equal(Expected, BuilderUI.frmGrammar.txtGrammar.Text)
             Assert.True(BuilderUI.GrammarModified)
             Assert.StartsWith(BuilderApp.AppNameVersionTitle() & " - (Untitled) (Modified)", Main.Text)
