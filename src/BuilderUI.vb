@@ -22,6 +22,7 @@ Module BuilderUI
 
     Public frmMain As WindowMain
     Public frmGrammar As WindowGrammar
+    Public frmTest As WindowTest
 
     ''' <summary>
     ''' Refills the main window and every open window that shows the grammar or its tables.
@@ -33,5 +34,28 @@ Module BuilderUI
             If TypeOf Child Is IUpdateForm Then CType(Child, IUpdateForm).UpdateData()
         Next
     End Sub
+
+    ''' <summary>
+    ''' Opens the Test window: made once, shown as an MDI child, brought to the front and refilled.
+    ''' </summary>
+    Public Sub ShowTestWindow()
+        If frmTest Is Nothing OrElse frmTest.IsDisposed Then
+            frmTest = New WindowTest
+            frmTest.MdiParent = frmMain
+        End If
+        frmTest.Show()
+        frmTest.Activate()
+        frmTest.UpdateData()
+    End Sub
+
+    ''' <summary>
+    ''' The editor the Edit menu acts on: the Test window's input while that window is the active
+    ''' one, else the grammar.
+    ''' </summary>
+    Public Function ActiveEditor() As CodeBox
+        ' joined at merge: the Edit menu's handlers (issue 3) act on ActiveEditor()
+        If frmTest IsNot Nothing AndAlso frmMain.ActiveMdiChild Is frmTest Then Return frmTest.txtTest
+        Return frmGrammar.txtGrammar
+    End Function
 
 End Module
