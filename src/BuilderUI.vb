@@ -33,6 +33,7 @@ Module BuilderUI
     Public frmLALR As WindowLALR
     Public frmNullableFirst As WindowNullableFirst
     Public frmDFA As WindowDFA
+    Public frmTest As WindowTest
 
     ''' <summary>
     ''' Refills the main window and every open window that shows the grammar or its tables.
