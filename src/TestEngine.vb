@@ -53,6 +53,20 @@ Module TestEngine
     End Function
 
     ''' <summary>
+    ''' Parses every file of the folder whose extension is Extension (with or without its dot), in
+    ''' name order, and returns each file's path with its last action: Accept or the error.
+    ''' </summary>
+    Public Function ParseFolder(ByVal Folder As String, ByVal Extension As String) As List(Of KeyValuePair(Of String, TestAction))
+        Dim Result As New List(Of KeyValuePair(Of String, TestAction))
+        Dim Files As String() = IO.Directory.GetFiles(Folder, "*." & Extension.TrimStart("."c))
+        Array.Sort(Files, StringComparer.OrdinalIgnoreCase)
+        For Each File As String In Files
+            Result.Add(New KeyValuePair(Of String, TestAction)(File, ParseText(IO.File.ReadAllText(File))))
+        Next
+        Return Result
+    End Function
+
+    ''' <summary>
     ''' The node the tree shows in Node's place: with TrimReductions, a node of a production whose
     ''' right side is one nonterminal gives way to that child.
     ''' </summary>

@@ -779,6 +779,16 @@ Partial Public Class WindowMain
         menuTestTrim.Checked = TestEngine.TrimReductions : tsbTestTrim.Checked = TestEngine.TrimReductions
     End Sub
 
+    Private Sub menuTestMultiFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuTestMultiFile.Click
+        If Not TestEngine.TablesBuilt() Then
+            MessageBox.Show("Build the LALR and DFA tables first.", "Multiple File Test", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return
+        End If
+        Using Wizard As New WindowMultiFileTest
+            Wizard.ShowDialog(Me)
+        End Using
+    End Sub
+
     Private Sub menuTest_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuTest.Click
         RefreshTestControls()
     End Sub

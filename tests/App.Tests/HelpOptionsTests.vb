@@ -270,6 +270,33 @@ Public Class HelpOptionsTests
     End Sub
 
     <Fact>
+    Public Sub MultipleFileTestListsPassedAndFailedFiles()
+        Dim Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "MultipleFileTest")
+        IO.Directory.CreateDirectory(Folder)
+        Try
+            Assert.True(BuildsCleanly(String.Join(vbCrLf, {"""Start Symbol"" = <List>", "Number = {Digit}+", "<List> ::= <List> ',' Number | Number"})))
+            IO.File.WriteAllText(IO.Path.Combine(Folder, "a.txt"), "1, 2, 3")
+            IO.File.WriteAllText(IO.Path.Combine(Folder, "b.txt"), "1," & vbCrLf & "2 3")
+            IO.File.WriteAllText(IO.Path.Combine(Folder, "c.txt"), "1 # 2")
+            IO.File.WriteAllText(IO.Path.Combine(Folder, "d.dat"), "not parsed")
+            Using Wizard As New WindowMultiFileTest
+                Wizard.txtFolder.Text = Folder
+                Wizard.txtExtension.Text = ".txt"
+                Wizard.RunTest()
+                Assert.Equal({"a.txt|Passed|||", "b.txt|Failed|1|2|Syntax Error: Read Number, expected (EOF), ','", "c.txt|Failed|0|2|Lexical Error: Unexpected character '#'"},
+                             Enumerable.Range(0, Wizard.tblResults.Rows.Count).Select(Function(Row) String.Join("|", Wizard.tblResults.Rows.Item(Row).ToArray())).ToArray())
+                Assert.Equal("1 passed, 2 failed", Wizard.lblSummary.Text)
+
+                Wizard.txtFolder.Text = IO.Path.Combine(Folder, "missing")
+                Wizard.RunTest()
+                Assert.StartsWith("There is no folder", Wizard.lblSummary.Text)
+            End Using
+        Finally
+            IO.Directory.Delete(Folder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CascadeArrangesTheChildWindows()
         Dim Main As New WindowMain
         Main.Show()
