@@ -114,12 +114,6 @@ Public Class ColorScheme
         Return Scheme
     End Function
 
-    Public Function Clone() As ColorScheme
-        Dim Copy As ColorScheme = FromText(ToText())
-        Copy.Modified = Modified
-        Return Copy
-    End Function
-
     ''' <summary>
     ''' The user's schemes saved in My.Settings, in the order they were saved.
     ''' </summary>
