@@ -30,7 +30,6 @@ Module DFABuild
         Select Case BuilderApp.State
             Case BuilderApp.BuildState.Start, BuilderApp.BuildState.GrammarWorking, BuilderApp.BuildState.GrammarError
                 BuildTables.LogAdd(LogSeverity.Error, "DFA", "Grammar not analyzed", "The DFA tables need a grammar that was analyzed without errors.")
-                BuilderUI.UpdateAllForms()
                 Return False
         End Select
 
@@ -98,7 +97,6 @@ Module DFABuild
         Else
             BuilderApp.State = BuilderApp.BuildState.DFAReady
         End If
-        BuilderUI.UpdateAllForms()
         Return Errors = 0
     End Function
 

@@ -42,7 +42,6 @@ Module LALRBuild
         Else
             BuilderApp.State = BuilderApp.BuildState.LALRReady
         End If
-        BuilderUI.UpdateAllForms()
         Return Errors = 0
     End Function
 

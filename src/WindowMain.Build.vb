@@ -23,7 +23,8 @@ Partial Public Class WindowMain
     End Sub
 
     ''' <summary>
-    ''' Runs a build step, and opens the log when the step left errors or warnings in it.
+    ''' Runs a build step, refills every window, and opens the log when the step left errors or
+    ''' warnings in it.
     ''' </summary>
     Private Sub RunStep(ByVal BuildStep As Func(Of Boolean), ByVal Section As String)
         BuildStep()
