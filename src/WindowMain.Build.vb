@@ -9,13 +9,11 @@ Partial Public Class WindowMain
 #Region "Build"
 
     ''' <summary>
-    ''' Analyzes the editor's grammar, refills every window, and opens the log when it has errors
-    ''' or warnings.
+    ''' Analyzes the editor's grammar as a build step, whose errors and warnings are all in the
+    ''' "Grammar" section of the log.
     ''' </summary>
     Private Sub RunAnalyze()
-        BuilderApp.AnalyzeGrammar(BuilderUI.frmGrammar.txtGrammar.Text)
-        BuilderUI.UpdateAllForms()
-        If BuilderApp.State <> BuilderApp.BuildState.GrammarReady Then BuilderUI.ShowWindow(BuilderUI.frmLog)
+        RunStep(Function() BuilderApp.AnalyzeGrammar(BuilderUI.frmGrammar.txtGrammar.Text), "Grammar")
     End Sub
 
     Private Sub menuProjectAnalyzeGrammar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuProjectAnalyzeGrammar.Click
