@@ -98,6 +98,13 @@ Module BuilderApp
     End Function
 
     ''' <summary>
+    ''' Whether the grammar was analyzed without errors, which the later steps and the writers need.
+    ''' </summary>
+    Public Function GrammarAnalyzed() As Boolean
+        Return State >= BuildState.GrammarReady AndAlso State <> BuildState.GrammarError
+    End Function
+
+    ''' <summary>
     ''' The Analyze step: reads and checks the grammar text into the cleared BuildTables, logging its
     ''' errors and warnings, and sets State to GrammarReady, GrammarWarning or GrammarError. True
     ''' when the grammar has no error.

@@ -27,11 +27,10 @@ Module DFABuild
     ''' </summary>
     Public Function CreateTables() As Boolean
         BuildTables.Log.RemoveAll(Function(Entry) Entry.Section = "DFA")
-        Select Case BuilderApp.State
-            Case BuilderApp.BuildState.Start, BuilderApp.BuildState.GrammarWorking, BuilderApp.BuildState.GrammarError
-                BuildTables.LogAdd(LogSeverity.Error, "DFA", "Grammar not analyzed", "The DFA tables need a grammar that was analyzed without errors.")
-                Return False
-        End Select
+        If Not BuilderApp.GrammarAnalyzed() Then
+            BuildTables.LogAdd(LogSeverity.Error, "DFA", "Grammar not analyzed", "The DFA tables need a grammar that was analyzed without errors.")
+            Return False
+        End If
 
         BuildTables.ClearDFA()
         NFA.Clear()

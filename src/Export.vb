@@ -31,13 +31,13 @@ Module Export
     ''' NeedParseTables asks for the LALR and DFA tables as well.
     ''' </summary>
     Public Function Missing(ByVal NeedParseTables As Boolean) As String
-        If BuilderApp.State < BuilderApp.BuildState.GrammarReady OrElse BuilderApp.State = BuilderApp.BuildState.GrammarError Then
+        If Not BuilderApp.GrammarAnalyzed() Then
             Return "Analyze the grammar without errors first."
         End If
         If NeedParseTables Then
             Select Case BuilderApp.State
                 Case BuilderApp.BuildState.DFAReady, BuilderApp.BuildState.DFAWarning, BuilderApp.BuildState.Complete, BuilderApp.BuildState.TablesSaved
-                    If BuildTables.LALR.Count > 0 And BuildTables.DFA.Count > 0 Then Return ""
+                    If TestEngine.TablesBuilt() Then Return ""
             End Select
             Return "Create the LALR parse tables and the DFA lexer tables without errors first."
         End If

@@ -20,7 +20,7 @@ Module LALRBuild
     ''' </summary>
     Public Function CreateTables() As Boolean
         BuildTables.Log.RemoveAll(Function(Entry) Entry.Section = "LALR")
-        If BuilderApp.State < BuilderApp.BuildState.GrammarReady OrElse BuilderApp.State = BuilderApp.BuildState.GrammarError Then
+        If Not BuilderApp.GrammarAnalyzed() Then
             BuildTables.LogAdd(LogSeverity.Error, "LALR", "Grammar not analyzed", "Analyze the grammar without errors before creating the LALR tables.")
             Return False
         End If
