@@ -55,7 +55,6 @@ Public Class WindowDFA
 
     Private Sub WindowDFA_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         UpdateWindowTitle()
-        UpdateData()
     End Sub
 
     Private Sub tblStates_RowDoubleClicked(ByVal e As System.Windows.Forms.MouseEventArgs, ByVal RowIndex As Integer, ByVal ColumnIndex As Integer) Handles tblStates.RowDoubleClicked

@@ -44,7 +44,6 @@ Public Class WindowNullableFirst
 
     Private Sub WindowNullableFirst_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         UpdateWindowTitle()
-        UpdateData()
     End Sub
 
     Private Sub tblSets_RowDoubleClicked(ByVal e As System.Windows.Forms.MouseEventArgs, ByVal RowIndex As Integer, ByVal ColumnIndex As Integer) Handles tblSets.RowDoubleClicked

@@ -248,7 +248,6 @@ Public Class WindowTest
 
     Private Sub WindowTest_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         UpdateWindowTitle()
-        UpdateData()
     End Sub
 
     ''' <summary>

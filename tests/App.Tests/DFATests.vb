@@ -193,6 +193,7 @@ Public Class DFATests
 
         Dim Window As New WindowDFA
         Window.Show()
+        Window.UpdateData()
         Try
             Dim Rows = Window.tblStates.Rows
             Dim Shown As String() = Enumerable.Range(0, Rows.Count).Select(Function(Row) String.Join("|", Rows.Item(Row).ToArray())).ToArray()
