@@ -178,11 +178,18 @@ Public Class SymbolBuild
             Return "<" & m_Name & ">"
         ElseIf Type = SymbolType.EndOfFile Or Type = SymbolType.Error Then
             Return "(" & m_Name & ")"
-        ElseIf System.Text.RegularExpressions.Regex.IsMatch(m_Name, "^[A-Za-z_][A-Za-z0-9_.]*$") Then
+        ElseIf IsPlainName() Then
             Return m_Name
         Else
             Return "'" & m_Name.Replace("'", "''") & "'"
         End If
+    End Function
+
+    ''' <summary>
+    ''' Whether the name is written without quotes: a letter or _, then letters, digits, _ and dots.
+    ''' </summary>
+    Public Function IsPlainName() As Boolean
+        Return System.Text.RegularExpressions.Regex.IsMatch(m_Name, "^[A-Za-z_][A-Za-z0-9_.]*$")
     End Function
 
     Public Overrides Function ToString() As String

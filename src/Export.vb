@@ -243,7 +243,7 @@ Module Export
     Private Function YACCName(ByVal Item As SymbolBuild) As String
         If Item.Type = SymbolType.Nonterminal Then Return Item.Name.Replace(" "c, "_"c).Replace("-"c, "_"c)
         If Item.Name.Length = 1 Then Return "'" & If(Item.Name = "'" Or Item.Name = "\", "\" & Item.Name, Item.Name) & "'"
-        If System.Text.RegularExpressions.Regex.IsMatch(Item.Name, "^[A-Za-z_][A-Za-z0-9_.]*$") Then Return Item.Name
+        If Item.IsPlainName() Then Return Item.Name
         Return "T" & Item.TableIndex
     End Function
 
