@@ -131,10 +131,7 @@ Partial Public Class WindowMain
     ''' Nothing for none, else Export.Missing's argument), and tells in the status line where it wrote.
     ''' </summary>
     Private Sub ExportFile(ByVal Title As String, ByVal Filter As String, ByVal Extension As String, ByVal Need As Boolean?, ByVal Write As Action(Of String), Optional ByVal Suffix As String = "")
-        If Need.HasValue AndAlso Export.Missing(Need.Value) <> "" Then
-            MessageBox.Show(Export.Missing(Need.Value), Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Return
-        End If
+        If Need.HasValue AndAlso SayMissing(Title, Need.Value) Then Return
         Dim Path As String = AskSavePath(Title, Filter, Extension, Suffix)
         If Path = "" Then Return
         Try
@@ -144,6 +141,15 @@ Partial Public Class WindowMain
             MessageBox.Show("The file could not be written: " & ex.Message, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Tells the user what Export.Missing finds missing, if anything; True when something is.
+    ''' </summary>
+    Private Function SayMissing(ByVal Title As String, ByVal NeedParseTables As Boolean) As Boolean
+        Dim Message As String = Export.Missing(NeedParseTables)
+        If Message <> "" Then MessageBox.Show(Message, Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Return Message <> ""
+    End Function
 
     Private Sub WriteText(ByVal Path As String, ByVal Text As String)
         IO.File.WriteAllText(Path, Text, New System.Text.UTF8Encoding(False))
@@ -166,10 +172,7 @@ Partial Public Class WindowMain
     ''' Asks for one of the shipped templates, then where to write the program filled from it.
     ''' </summary>
     Private Sub menuProjectSkeletonProgram_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuProjectSkeletonProgram.Click
-        If Export.Missing(False) <> "" Then
-            MessageBox.Show(Export.Missing(False), "Create a Skeleton Program", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Return
-        End If
+        If SayMissing("Create a Skeleton Program", False) Then Return
         Dim Template As String
         Using Dialog As New OpenFileDialog
             Dialog.Title = "Choose a Program Template"
