@@ -7,18 +7,11 @@ Option Compare Text
 Module WebPage
 
     ''' <summary>
-    ''' The colour scheme the page is styled by.
-    ''' </summary>
-    Private Function PageScheme() As ColorScheme
-        Return ColorScheme.Current
-    End Function
-
-    ''' <summary>
-    ''' The page: a style sheet with a class for each of the scheme's colours, the grammar's text
+    ''' The page: a style sheet with a class for each colour of the current scheme, the grammar's text
     ''' from the editor Box (each piece in the class of its keyword), then every table.
     ''' </summary>
     Public Function Create(ByVal Box As CodeBox) As String
-        Dim Scheme As ColorScheme = PageScheme()
+        Dim Scheme As ColorScheme = ColorScheme.Current
         Dim Page As New System.Text.StringBuilder
         Dim Title As String = BuilderUtility.HTMLText(Export.GrammarName(), False, False)
         Page.Append("<!DOCTYPE html>" & vbCrLf)
