@@ -79,11 +79,10 @@ Partial Public Class WindowMain
     End Sub
 
     ''' <summary>
-    ''' The main window shows no table itself; the state panel follows the build.
+    ''' The main window shows no table itself; the state panel and the Test controls follow the build.
     ''' </summary>
     Public Sub UpdateData() Implements BuilderUI.IUpdateForm.UpdateData
-        ShowBuildState()
-        RefreshTestControls()
+        RefreshControls()
     End Sub
 
     ''' <summary>
