@@ -4,26 +4,7 @@ Option Compare Text
 ''' The DFA step (J18) and its window, on tables that a small fixture fills as Analyze would.
 ''' </summary>
 Public Class DFATests
-
-    Private Shared Function Chars(ByVal Text As String) As RegExpNode
-        Return New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = New CharacterSet(Text)}
-    End Function
-
-    Private Shared Function Node(ByVal Kind As RegExpKind, ByVal Quantifier As String, ByVal ParamArray Children() As RegExpNode) As RegExpNode
-        Dim Result As New RegExpNode With {.Kind = Kind, .Quantifier = Quantifier}
-        Result.Children.AddRange(Children)
-        Return Result
-    End Function
-
-    Private Shared Function Literal(ByVal Text As String) As RegExpNode
-        Return Node(RegExpKind.Sequence, "", Text.Select(Function(Ch) Chars(Ch)).ToArray())
-    End Function
-
-    Private Shared Function Terminal(ByVal Name As String, ByVal Type As SymbolType, ByVal Expression As RegExpNode) As SymbolBuild
-        Dim Symbol As New SymbolBuild(Name, Type) With {.TableIndex = BuildTables.Symbol.Count, .Expression = Expression}
-        BuildTables.Symbol.Add(Symbol)
-        Return Symbol
-    End Function
+    Inherits TableFixture
 
     ''' <summary>
     ''' Empty tables as a successful Analyze leaves them: EOF and Error, then the given terminals.
@@ -32,8 +13,8 @@ Public Class DFATests
         BuildTables.Clear()
         BuildTables.CaseSensitive = CaseSensitive
         BuilderApp.State = BuilderApp.BuildState.GrammarReady
-        Terminal("EOF", SymbolType.EndOfFile, Nothing)
-        Terminal("Error", SymbolType.Error, Nothing)
+        Add("EOF", SymbolType.EndOfFile, Nothing)
+        Add("Error", SymbolType.Error, Nothing)
     End Sub
 
     Private Shared ReadOnly Letter As New CharacterSet("abcdefghijklmnopqrstuvwxyzABCDEFGHIJKLMNOPQRSTUVWXYZ")
@@ -65,16 +46,16 @@ Public Class DFATests
     <Fact>
     Public Sub CreateTablesTokenizesTheExpressionGrammar()
         Analyzed(True)
-        Terminal("Whitespace", SymbolType.Noise, Node(RegExpKind.Kleene, "+", Chars(" " & vbTab)))
-        Terminal("Identifier", SymbolType.Content, Identifier())
-        Terminal("Number", SymbolType.Content, Node(RegExpKind.Kleene, "+", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Digit}))
+        Add("Whitespace", SymbolType.Noise, Node(RegExpKind.Kleene, "+", Chars(" " & vbTab)))
+        Add("Identifier", SymbolType.Content, Identifier())
+        Add("Number", SymbolType.Content, Node(RegExpKind.Kleene, "+", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Digit}))
         For Each Text As String In {"if", "then", "+", "*", "(", ")", "=", "=="}
-            Terminal(Text, SymbolType.Content, Literal(Text))
+            Add(Text, SymbolType.Content, Literal(Text))
         Next
-        Dim Comment As SymbolBuild = Terminal("Comment", SymbolType.Noise, Nothing)
-        Terminal("Comment Start", SymbolType.GroupStart, Literal("/*"))
-        Terminal("Comment End", SymbolType.GroupEnd, Literal("*/"))
-        Terminal("Expr", SymbolType.Nonterminal, Nothing)
+        Dim Comment As SymbolBuild = Add("Comment", SymbolType.Noise, Nothing)
+        Add("Comment Start", SymbolType.GroupStart, Literal("/*"))
+        Add("Comment End", SymbolType.GroupEnd, Literal("*/"))
+        Add("Expr", SymbolType.Nonterminal, Nothing)
 
         Assert.True(DFABuild.CreateTables())
         Assert.Equal(BuilderApp.BuildState.DFAReady, BuilderApp.State)
@@ -133,9 +114,9 @@ Public Class DFATests
     Public Sub CaseInsensitiveLettersMatchBothCasesAndKeywordsWin()
         For Each Sensitive As Boolean In {False, True}
             Analyzed(Sensitive)
-            Terminal("Identifier", SymbolType.Content, Identifier())
-            Terminal("if", SymbolType.Content, Literal("if"))
-            Terminal("Hex", SymbolType.Content, Node(RegExpKind.Sequence, "", Chars("#"), Node(RegExpKind.Kleene, "+", Chars("abc"))))
+            Add("Identifier", SymbolType.Content, Identifier())
+            Add("if", SymbolType.Content, Literal("if"))
+            Add("Hex", SymbolType.Content, Node(RegExpKind.Sequence, "", Chars("#"), Node(RegExpKind.Kleene, "+", Chars("abc"))))
             Assert.True(DFABuild.CreateTables())
             Dim Read As String() = {"if", "IF", "If", "iF", "ifx", "#abc", "#ABC", "#aBc"}
             Dim Expected As String() = If(Sensitive,
@@ -148,9 +129,9 @@ Public Class DFATests
     <Fact>
     Public Sub TwoTerminalsAcceptingTheSameTextAreAConflict()
         Analyzed(True)
-        Terminal("Number", SymbolType.Content, Node(RegExpKind.Kleene, "+", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Digit}))
-        Terminal("Integer", SymbolType.Content, Node(RegExpKind.Alternation, "", Chars("0"), Node(RegExpKind.Sequence, "", Chars("123456789"), Node(RegExpKind.Kleene, "*", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Digit}))))
-        Terminal("Zero", SymbolType.Content, Literal("00"))
+        Add("Number", SymbolType.Content, Node(RegExpKind.Kleene, "+", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Digit}))
+        Add("Integer", SymbolType.Content, Node(RegExpKind.Alternation, "", Chars("0"), Node(RegExpKind.Sequence, "", Chars("123456789"), Node(RegExpKind.Kleene, "*", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Digit}))))
+        Add("Zero", SymbolType.Content, Literal("00"))
         BuildTables.LALR.Add(New LRStateBuild)
 
         Assert.False(DFABuild.CreateTables())
@@ -165,8 +146,8 @@ Public Class DFATests
     <Fact>
     Public Sub EmptyAcceptingTerminalOrNoAnalysisIsAnError()
         Analyzed(True)
-        Terminal("Letters", SymbolType.Content, Node(RegExpKind.Kleene, "*", Chars("ab")))
-        Terminal("Sign", SymbolType.Content, Node(RegExpKind.Sequence, "", Node(RegExpKind.Kleene, "?", Chars("-")), Node(RegExpKind.Kleene, "+", Chars("1"))))
+        Add("Letters", SymbolType.Content, Node(RegExpKind.Kleene, "*", Chars("ab")))
+        Add("Sign", SymbolType.Content, Node(RegExpKind.Sequence, "", Node(RegExpKind.Kleene, "?", Chars("-")), Node(RegExpKind.Kleene, "+", Chars("1"))))
 
         Assert.False(DFABuild.CreateTables())
         Assert.Equal(BuilderApp.BuildState.DFAError, BuilderApp.State)
@@ -187,8 +168,8 @@ Public Class DFATests
     <Fact>
     Public Sub WindowShowsEachStateWithItsEdges()
         Analyzed(True)
-        Terminal("Number", SymbolType.Content, Node(RegExpKind.Kleene, "+", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Digit}))
-        Terminal("==", SymbolType.Content, Literal("=="))
+        Add("Number", SymbolType.Content, Node(RegExpKind.Kleene, "+", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Digit}))
+        Add("==", SymbolType.Content, Literal("=="))
         DFABuild.CreateTables()
 
         Dim Window As New WindowDFA

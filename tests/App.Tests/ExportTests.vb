@@ -5,18 +5,7 @@ Option Compare Text
 ''' on an expression grammar that the fixture fills as Analyze would and builds to Complete.
 ''' </summary>
 Public Class ExportTests
-
-    Private Shared Function Add(ByVal Name As String, ByVal Type As SymbolType) As SymbolBuild
-        Dim Symbol As New SymbolBuild(Name, Type) With {.TableIndex = BuildTables.Symbol.Count}
-        BuildTables.Symbol.Add(Symbol)
-        Return Symbol
-    End Function
-
-    Private Shared Sub Rule(ByVal Head As SymbolBuild, ByVal ParamArray Handle() As SymbolBuild)
-        Dim Made As New ProductionBuild With {.TableIndex = BuildTables.Production.Count, .Head = Head}
-        Made.Handle.AddRange(Handle)
-        BuildTables.Production.Add(Made)
-    End Sub
+    Inherits TableFixture
 
     ''' <summary>
     ''' The expression grammar with a line comment group, analyzed, then its LALR and DFA tables

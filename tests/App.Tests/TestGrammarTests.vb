@@ -5,32 +5,7 @@ Option Compare Text
 ''' expression grammar whose tables a fixture fills as Analyze would and the LALR and DFA steps build.
 ''' </summary>
 Public Class TestGrammarTests
-
-    Private Shared Function Chars(ByVal Source As CharacterSet) As RegExpNode
-        Return New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Source}
-    End Function
-
-    Private Shared Function Node(ByVal Kind As RegExpKind, ByVal Quantifier As String, ByVal ParamArray Children() As RegExpNode) As RegExpNode
-        Dim Result As New RegExpNode With {.Kind = Kind, .Quantifier = Quantifier}
-        Result.Children.AddRange(Children)
-        Return Result
-    End Function
-
-    Private Shared Function Literal(ByVal Text As String) As RegExpNode
-        Return Node(RegExpKind.Sequence, "", Text.Select(Function(Ch) Chars(New CharacterSet(Ch))).ToArray())
-    End Function
-
-    Private Shared Function Add(ByVal Name As String, ByVal Type As SymbolType, Optional ByVal Expression As RegExpNode = Nothing) As SymbolBuild
-        Dim Symbol As New SymbolBuild(Name, Type) With {.TableIndex = BuildTables.Symbol.Count, .Expression = Expression}
-        BuildTables.Symbol.Add(Symbol)
-        Return Symbol
-    End Function
-
-    Private Shared Sub Rule(ByVal Head As SymbolBuild, ByVal ParamArray Handle() As SymbolBuild)
-        Dim Made As New ProductionBuild With {.TableIndex = BuildTables.Production.Count, .Head = Head}
-        Made.Handle.AddRange(Handle)
-        BuildTables.Production.Add(Made)
-    End Sub
+    Inherits TableFixture
 
     ''' <summary>
     ''' Builds to Complete: Expr ::= Expr '+' Term | Term; Term ::= Term '*' Value | Value; Value ::=
