@@ -44,46 +44,6 @@ Public Class DFATests
     End Function
 
     <Fact>
-    Public Sub CreateTablesTokenizesTheExpressionGrammar()
-        Analyzed(True)
-        Add("Whitespace", SymbolType.Noise, Node(RegExpKind.Kleene, "+", Chars(" " & vbTab)))
-        Add("Identifier", SymbolType.Content, Identifier())
-        Add("Number", SymbolType.Content, Node(RegExpKind.Kleene, "+", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Digit}))
-        For Each Text As String In {"if", "then", "+", "*", "(", ")", "=", "=="}
-            Add(Text, SymbolType.Content, Literal(Text))
-        Next
-        Dim Comment As SymbolBuild = Add("Comment", SymbolType.Noise, Nothing)
-        Add("Comment Start", SymbolType.GroupStart, Literal("/*"))
-        Add("Comment End", SymbolType.GroupEnd, Literal("*/"))
-        Add("Expr", SymbolType.Nonterminal, Nothing)
-
-        Assert.True(DFABuild.CreateTables())
-        Assert.Equal(BuilderApp.BuildState.DFAReady, BuilderApp.State)
-        Assert.Empty(DFAErrors())
-        Dim Read As String() = {"if", "iff", "i", "x1", "then", "42", "  ", "=", "==", "*", "/*", "*/", "/", "1a", "=+"}
-        Assert.Equal({"if", "Identifier", "Identifier", "Identifier", "then", "Number", "Whitespace", "=", "==", "*", "Comment Start", "Comment End", "", "", ""}, Read.Select(Function(Text) Accepts(Text)).ToArray())
-
-        For Each State As DFAStateBuild In BuildTables.DFA
-            Dim Seen As New CharacterSet
-            For Each Edge As DFAEdgeBuild In State.Edges
-                Assert.True(Edge.Chars.IsEqual(BuildTables.DFACharSet(Edge.CharSetIndex)))
-                Assert.True(Seen.Intersect(Edge.Chars).IsEmpty())
-                Seen = Seen.Union(Edge.Chars)
-            Next
-            Assert.Equal(State.Edges.Select(Function(Edge) Edge.Target).Distinct().Count(), State.Edges.Count)
-        Next
-
-        BuildTables.LALR.Add(New LRStateBuild)
-        Assert.True(DFABuild.CreateTables())
-        Assert.Equal(BuilderApp.BuildState.Complete, BuilderApp.State)
-        Assert.Single(BuildTables.Log.Where(Function(Entry) Entry.Section = "DFA"))
-
-        BuilderApp.ResetBuild()
-        Assert.Empty(BuildTables.DFA)
-        Assert.Empty(BuildTables.DFACharSet)
-    End Sub
-
-    <Fact>
     Public Sub CreateDFAMenuTokenizesAnAnalyzedGrammar()
         Dim Main As WindowMain = AnalyzeTests.StartMain()
         Try
@@ -100,11 +60,30 @@ Public Class DFATests
 
             Assert.Equal(BuilderApp.BuildState.DFAReady, BuilderApp.State)
             Assert.Empty(DFAErrors())
-            Dim Read As String() = {"if", "iff", "If", "x1", "42", "  ", "=", "==", "/*", "*/", "/", "1a"}
-            Assert.Equal({"if", "Identifier", "Identifier", "Identifier", "Number", "Whitespace", "=", "==", "Comment Start", "Comment End", "", ""}, Read.Select(Function(Text) Accepts(Text)).ToArray())
+            Dim Read As String() = {"if", "iff", "i", "If", "x1", "then", "42", "  ", "=", "==", "/*", "*/", "/", "1a", "=+"}
+            Assert.Equal({"if", "Identifier", "Identifier", "Identifier", "Identifier", "then", "Number", "Whitespace", "=", "==", "Comment Start", "Comment End", "", "", ""}, Read.Select(Function(Text) Accepts(Text)).ToArray())
+            For Each State As DFAStateBuild In BuildTables.DFA
+                Dim Seen As New CharacterSet
+                For Each Edge As DFAEdgeBuild In State.Edges
+                    Assert.True(Edge.Chars.IsEqual(BuildTables.DFACharSet(Edge.CharSetIndex)))
+                    Assert.True(Seen.Intersect(Edge.Chars).IsEmpty())
+                    Seen = Seen.Union(Edge.Chars)
+                Next
+                Assert.Equal(State.Edges.Select(Function(Edge) Edge.Target).Distinct().Count(), State.Edges.Count)
+            Next
+
+            ' With the LALR tables built as well, the step ends at Complete, its earlier log entries replaced.
+            Main.menuProjectCreateLALR.PerformClick()
+            Main.menuProjectCreateDFA.PerformClick()
+            Assert.Equal(BuilderApp.BuildState.Complete, BuilderApp.State)
+            Assert.Single(BuildTables.Log.Where(Function(Entry) Entry.Section = "DFA"))
 
             Main.menuWindowDFA.PerformClick()
             Assert.Equal(BuildTables.DFA.Sum(Function(State) Math.Max(1, State.Edges.Count)), BuilderUI.frmDFA.tblStates.Rows.Count)
+
+            Main.menuProjectReset.PerformClick()
+            Assert.Empty(BuildTables.DFA)
+            Assert.Empty(BuildTables.DFACharSet)
         Finally
             AnalyzeTests.CloseMain(Main)
         End Try
