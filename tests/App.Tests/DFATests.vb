@@ -4,26 +4,7 @@ Option Compare Text
 ''' The DFA step (J18) and its window, on tables that a small fixture fills as Analyze would.
 ''' </summary>
 Public Class DFATests
-
-    Private Shared Function Chars(ByVal Text As String) As RegExpNode
-        Return New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = New CharacterSet(Text)}
-    End Function
-
-    Private Shared Function Node(ByVal Kind As RegExpKind, ByVal Quantifier As String, ByVal ParamArray Children() As RegExpNode) As RegExpNode
-        Dim Result As New RegExpNode With {.Kind = Kind, .Quantifier = Quantifier}
-        Result.Children.AddRange(Children)
-        Return Result
-    End Function
-
-    Private Shared Function Literal(ByVal Text As String) As RegExpNode
-        Return Node(RegExpKind.Sequence, "", Text.Select(Function(Ch) Chars(Ch)).ToArray())
-    End Function
-
-    Private Shared Function Terminal(ByVal Name As String, ByVal Type As SymbolType, ByVal Expression As RegExpNode) As SymbolBuild
-        Dim Symbol As New SymbolBuild(Name, Type) With {.TableIndex = BuildTables.Symbol.Count, .Expression = Expression}
-        BuildTables.Symbol.Add(Symbol)
-        Return Symbol
-    End Function
+    Inherits TableFixture
 
     ''' <summary>
     ''' Empty tables as a successful Analyze leaves them: EOF and Error, then the given terminals.
@@ -32,8 +13,8 @@ Public Class DFATests
         BuildTables.Clear()
         BuildTables.CaseSensitive = CaseSensitive
         BuilderApp.State = BuilderApp.BuildState.GrammarReady
-        Terminal("EOF", SymbolType.EndOfFile, Nothing)
-        Terminal("Error", SymbolType.Error, Nothing)
+        Add("EOF", SymbolType.EndOfFile, Nothing)
+        Add("Error", SymbolType.Error, Nothing)
     End Sub
 
     Private Shared ReadOnly Letter As New CharacterSet("abcdefghijklmnopqrstuvwxyzABCDEFGHIJKLMNOPQRSTUVWXYZ")
@@ -63,46 +44,6 @@ Public Class DFATests
     End Function
 
     <Fact>
-    Public Sub CreateTablesTokenizesTheExpressionGrammar()
-        Analyzed(True)
-        Terminal("Whitespace", SymbolType.Noise, Node(RegExpKind.Kleene, "+", Chars(" " & vbTab)))
-        Terminal("Identifier", SymbolType.Content, Identifier())
-        Terminal("Number", SymbolType.Content, Node(RegExpKind.Kleene, "+", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Digit}))
-        For Each Text As String In {"if", "then", "+", "*", "(", ")", "=", "=="}
-            Terminal(Text, SymbolType.Content, Literal(Text))
-        Next
-        Dim Comment As SymbolBuild = Terminal("Comment", SymbolType.Noise, Nothing)
-        Terminal("Comment Start", SymbolType.GroupStart, Literal("/*"))
-        Terminal("Comment End", SymbolType.GroupEnd, Literal("*/"))
-        Terminal("Expr", SymbolType.Nonterminal, Nothing)
-
-        Assert.True(DFABuild.CreateTables())
-        Assert.Equal(BuilderApp.BuildState.DFAReady, BuilderApp.State)
-        Assert.Empty(DFAErrors())
-        Dim Read As String() = {"if", "iff", "i", "x1", "then", "42", "  ", "=", "==", "*", "/*", "*/", "/", "1a", "=+"}
-        Assert.Equal({"if", "Identifier", "Identifier", "Identifier", "then", "Number", "Whitespace", "=", "==", "*", "Comment Start", "Comment End", "", "", ""}, Read.Select(Function(Text) Accepts(Text)).ToArray())
-
-        For Each State As DFAStateBuild In BuildTables.DFA
-            Dim Seen As New CharacterSet
-            For Each Edge As DFAEdgeBuild In State.Edges
-                Assert.True(Edge.Chars.IsEqual(BuildTables.DFACharSet(Edge.CharSetIndex)))
-                Assert.True(Seen.Intersect(Edge.Chars).IsEmpty())
-                Seen = Seen.Union(Edge.Chars)
-            Next
-            Assert.Equal(State.Edges.Select(Function(Edge) Edge.Target).Distinct().Count(), State.Edges.Count)
-        Next
-
-        BuildTables.LALR.Add(New LRStateBuild)
-        Assert.True(DFABuild.CreateTables())
-        Assert.Equal(BuilderApp.BuildState.Complete, BuilderApp.State)
-        Assert.Single(BuildTables.Log.Where(Function(Entry) Entry.Section = "DFA"))
-
-        BuilderApp.ResetBuild()
-        Assert.Empty(BuildTables.DFA)
-        Assert.Empty(BuildTables.DFACharSet)
-    End Sub
-
-    <Fact>
     Public Sub CreateDFAMenuTokenizesAnAnalyzedGrammar()
         Dim Main As WindowMain = AnalyzeTests.StartMain()
         Try
@@ -119,11 +60,30 @@ Public Class DFATests
 
             Assert.Equal(BuilderApp.BuildState.DFAReady, BuilderApp.State)
             Assert.Empty(DFAErrors())
-            Dim Read As String() = {"if", "iff", "If", "x1", "42", "  ", "=", "==", "/*", "*/", "/", "1a"}
-            Assert.Equal({"if", "Identifier", "Identifier", "Identifier", "Number", "Whitespace", "=", "==", "Comment Start", "Comment End", "", ""}, Read.Select(Function(Text) Accepts(Text)).ToArray())
+            Dim Read As String() = {"if", "iff", "i", "If", "x1", "then", "42", "  ", "=", "==", "/*", "*/", "/", "1a", "=+"}
+            Assert.Equal({"if", "Identifier", "Identifier", "Identifier", "Identifier", "then", "Number", "Whitespace", "=", "==", "Comment Start", "Comment End", "", "", ""}, Read.Select(Function(Text) Accepts(Text)).ToArray())
+            For Each State As DFAStateBuild In BuildTables.DFA
+                Dim Seen As New CharacterSet
+                For Each Edge As DFAEdgeBuild In State.Edges
+                    Assert.True(Edge.Chars.IsEqual(BuildTables.DFACharSet(Edge.CharSetIndex)))
+                    Assert.True(Seen.Intersect(Edge.Chars).IsEmpty())
+                    Seen = Seen.Union(Edge.Chars)
+                Next
+                Assert.Equal(State.Edges.Select(Function(Edge) Edge.Target).Distinct().Count(), State.Edges.Count)
+            Next
+
+            ' With the LALR tables built as well, the step ends at Complete, its earlier log entries replaced.
+            Main.menuProjectCreateLALR.PerformClick()
+            Main.menuProjectCreateDFA.PerformClick()
+            Assert.Equal(BuilderApp.BuildState.Complete, BuilderApp.State)
+            Assert.Single(BuildTables.Log.Where(Function(Entry) Entry.Section = "DFA"))
 
             Main.menuWindowDFA.PerformClick()
             Assert.Equal(BuildTables.DFA.Sum(Function(State) Math.Max(1, State.Edges.Count)), BuilderUI.frmDFA.tblStates.Rows.Count)
+
+            Main.menuProjectReset.PerformClick()
+            Assert.Empty(BuildTables.DFA)
+            Assert.Empty(BuildTables.DFACharSet)
         Finally
             AnalyzeTests.CloseMain(Main)
         End Try
@@ -133,9 +93,9 @@ Public Class DFATests
     Public Sub CaseInsensitiveLettersMatchBothCasesAndKeywordsWin()
         For Each Sensitive As Boolean In {False, True}
             Analyzed(Sensitive)
-            Terminal("Identifier", SymbolType.Content, Identifier())
-            Terminal("if", SymbolType.Content, Literal("if"))
-            Terminal("Hex", SymbolType.Content, Node(RegExpKind.Sequence, "", Chars("#"), Node(RegExpKind.Kleene, "+", Chars("abc"))))
+            Add("Identifier", SymbolType.Content, Identifier())
+            Add("if", SymbolType.Content, Literal("if"))
+            Add("Hex", SymbolType.Content, Node(RegExpKind.Sequence, "", Chars("#"), Node(RegExpKind.Kleene, "+", Chars("abc"))))
             Assert.True(DFABuild.CreateTables())
             Dim Read As String() = {"if", "IF", "If", "iF", "ifx", "#abc", "#ABC", "#aBc"}
             Dim Expected As String() = If(Sensitive,
@@ -148,9 +108,9 @@ Public Class DFATests
     <Fact>
     Public Sub TwoTerminalsAcceptingTheSameTextAreAConflict()
         Analyzed(True)
-        Terminal("Number", SymbolType.Content, Node(RegExpKind.Kleene, "+", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Digit}))
-        Terminal("Integer", SymbolType.Content, Node(RegExpKind.Alternation, "", Chars("0"), Node(RegExpKind.Sequence, "", Chars("123456789"), Node(RegExpKind.Kleene, "*", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Digit}))))
-        Terminal("Zero", SymbolType.Content, Literal("00"))
+        Add("Number", SymbolType.Content, Node(RegExpKind.Kleene, "+", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Digit}))
+        Add("Integer", SymbolType.Content, Node(RegExpKind.Alternation, "", Chars("0"), Node(RegExpKind.Sequence, "", Chars("123456789"), Node(RegExpKind.Kleene, "*", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Digit}))))
+        Add("Zero", SymbolType.Content, Literal("00"))
         BuildTables.LALR.Add(New LRStateBuild)
 
         Assert.False(DFABuild.CreateTables())
@@ -165,8 +125,8 @@ Public Class DFATests
     <Fact>
     Public Sub EmptyAcceptingTerminalOrNoAnalysisIsAnError()
         Analyzed(True)
-        Terminal("Letters", SymbolType.Content, Node(RegExpKind.Kleene, "*", Chars("ab")))
-        Terminal("Sign", SymbolType.Content, Node(RegExpKind.Sequence, "", Node(RegExpKind.Kleene, "?", Chars("-")), Node(RegExpKind.Kleene, "+", Chars("1"))))
+        Add("Letters", SymbolType.Content, Node(RegExpKind.Kleene, "*", Chars("ab")))
+        Add("Sign", SymbolType.Content, Node(RegExpKind.Sequence, "", Node(RegExpKind.Kleene, "?", Chars("-")), Node(RegExpKind.Kleene, "+", Chars("1"))))
 
         Assert.False(DFABuild.CreateTables())
         Assert.Equal(BuilderApp.BuildState.DFAError, BuilderApp.State)
@@ -187,12 +147,13 @@ Public Class DFATests
     <Fact>
     Public Sub WindowShowsEachStateWithItsEdges()
         Analyzed(True)
-        Terminal("Number", SymbolType.Content, Node(RegExpKind.Kleene, "+", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Digit}))
-        Terminal("==", SymbolType.Content, Literal("=="))
+        Add("Number", SymbolType.Content, Node(RegExpKind.Kleene, "+", New RegExpNode With {.Kind = RegExpKind.CharSet, .Chars = Digit}))
+        Add("==", SymbolType.Content, Literal("=="))
         DFABuild.CreateTables()
 
         Dim Window As New WindowDFA
         Window.Show()
+        Window.UpdateData()
         Try
             Dim Rows = Window.tblStates.Rows
             Dim Shown As String() = Enumerable.Range(0, Rows.Count).Select(Function(Row) String.Join("|", Rows.Item(Row).ToArray())).ToArray()
