@@ -89,9 +89,9 @@ Module BuilderApp
         Select Case Value
             Case BuildState.Start : Return "Click Next to read and check the grammar."
             Case BuildState.GrammarWorking, BuildState.LALRWorking, BuildState.DFAWorking : Return "Please wait."
-            Case BuildState.GrammarReady, BuildState.GrammarWarning : Return "Click Next to create the LALR parse tables."
+            Case BuildState.GrammarReady, BuildState.GrammarWarning, BuildState.DFAReady, BuildState.DFAWarning : Return "Click Next to create the LALR parse tables."
             Case BuildState.LALRReady, BuildState.LALRWarning : Return "Click Next to create the DFA lexer tables."
-            Case BuildState.DFAReady, BuildState.DFAWarning, BuildState.Complete : Return "Click Next to save the tables."
+            Case BuildState.Complete : Return "Click Next to save the tables."
             Case BuildState.TablesSaved : Return "The tables were saved."
             Case Else : Return "See the log for the errors, mend the grammar and click Next to try again."
         End Select
@@ -102,6 +102,14 @@ Module BuilderApp
     ''' </summary>
     Public Function GrammarAnalyzed() As Boolean
         Return State >= BuildState.GrammarReady AndAlso State <> BuildState.GrammarError
+    End Function
+
+    ''' <summary>
+    ''' Whether the log holds an error of a build step's section, "LALR" or "DFA", whose state the
+    ''' other step keeps.
+    ''' </summary>
+    Public Function StepFailed(ByVal Section As String) As Boolean
+        Return BuildTables.Log.Any(Function(Entry) Entry.Section = Section And Entry.Severity = LogSeverity.Error)
     End Function
 
     ''' <summary>

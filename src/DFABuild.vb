@@ -89,10 +89,12 @@ Module DFABuild
         BuildTables.LogAdd(LogSeverity.Details, "DFA", "DFA Tables Created", BuildTables.DFA.Count & " states over " & BuildTables.DFACharSet.Count & " character sets.")
         If Errors > 0 Then
             BuilderApp.State = BuilderApp.BuildState.DFAError
-        ElseIf Warnings > 0 Then
-            BuilderApp.State = BuilderApp.BuildState.DFAWarning
+        ElseIf BuilderApp.StepFailed("LALR") Then
+            BuilderApp.State = BuilderApp.BuildState.LALRError
         ElseIf BuildTables.LALR.Count > 0 Then
             BuilderApp.State = BuilderApp.BuildState.Complete
+        ElseIf Warnings > 0 Then
+            BuilderApp.State = BuilderApp.BuildState.DFAWarning
         Else
             BuilderApp.State = BuilderApp.BuildState.DFAReady
         End If

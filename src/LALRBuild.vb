@@ -15,7 +15,7 @@ Module LALRBuild
     ''' <summary>
     ''' Refills BuildTables.LALR, InitialLALRState and each nonterminal's Nullable and First from the
     ''' analyzed grammar, logs conflicts and sets the build state to LALRReady, LALRWarning or
-    ''' LALRError. Returns False, leaving the state alone, when the grammar is not analyzed without
+    ''' LALRError, or keeps the DFA step's error, or Complete when the DFA tables exist. Returns False, leaving the state alone, when the grammar is not analyzed without
     ''' errors; False also when a reduce-reduce conflict made it LALRError.
     ''' </summary>
     Public Function CreateTables() As Boolean
@@ -37,6 +37,10 @@ Module LALRBuild
 
         If Errors > 0 Then
             BuilderApp.State = BuilderApp.BuildState.LALRError
+        ElseIf BuilderApp.StepFailed("DFA") Then
+            BuilderApp.State = BuilderApp.BuildState.DFAError
+        ElseIf BuildTables.DFA.Count > 0 Then
+            BuilderApp.State = BuilderApp.BuildState.Complete
         ElseIf Warnings > 0 Then
             BuilderApp.State = BuilderApp.BuildState.LALRWarning
         Else

@@ -215,4 +215,35 @@ Public Class AnalyzeTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TheTableStepsInAnyOrderEndCompleteOrKeepTheirErrors()
+        Dim Main As WindowMain = StartMain()
+        Try
+            ' DFA first: Next then creates the LALR tables, and the build is complete.
+            BuilderUI.frmGrammar.txtGrammar.Text = Calc
+            Main.menuProjectAnalyzeGrammar.PerformClick()
+            Main.menuProjectCreateDFA.PerformClick()
+            Assert.Equal("Click Next to create the LALR parse tables.", Main.lblStateDescription.Text)
+            Main.btnContinue.PerformClick()
+            Assert.Equal(BuilderApp.BuildState.Complete, BuilderApp.State)
+            Main.menuProjectCreateLALR.PerformClick()
+            Assert.Equal(BuilderApp.BuildState.Complete, BuilderApp.State)
+            Assert.Equal("", Export.Missing(True))
+
+            ' A reduce-reduce conflict stays through the DFA step, and the tables are not saved.
+            BuilderUI.frmGrammar.txtGrammar.Text = String.Join(vbCrLf, {
+                """Start Symbol"" = <S>",
+                "<S> ::= 'a' <A> 'd' | 'b' <B> 'd' | 'a' <B> 'e' | 'b' <A> 'e'",
+                "<A> ::= 'c'",
+                "<B> ::= 'c'"})
+            Main.menuProjectAnalyzeGrammar.PerformClick()
+            Main.menuProjectCreateLALR.PerformClick()
+            Main.menuProjectCreateDFA.PerformClick()
+            Assert.Equal(BuilderApp.BuildState.LALRError, BuilderApp.State)
+            Assert.Equal("Create the LALR parse tables and the DFA lexer tables without errors first.", Export.Missing(True))
+        Finally
+            CloseMain(Main)
+        End Try
+    End Sub
+
 End Class
