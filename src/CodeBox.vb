@@ -1745,7 +1745,7 @@ Partial Public Class CodeBox
         If Not Sel.Type = EditType.None Then
             AddUndo(Sel)
             m_Cursor = Sel.NewPosition
-            m_Selection = Sel.NewRange
+            m_Selection = New TextRange(Sel.NewRange)
         End If
     End Sub
     Private Sub EditUnindent()
@@ -1760,7 +1760,7 @@ Partial Public Class CodeBox
         If Not Sel.Type = EditType.None Then
             AddUndo(Sel)
             m_Cursor = Sel.NewPosition
-            m_Selection = Sel.NewRange
+            m_Selection = New TextRange(Sel.NewRange)
         End If
     End Sub
     ''' <summary>
@@ -2930,6 +2930,7 @@ Partial Public Class CodeBox
             If Not Edit.Type = EditType.None Then
                 AddUndo(Edit)
                 m_Cursor = Edit.NewPosition
+                m_Selection = New TextRange(Edit.NewRange)
             End If
         Else
             Edit = DoPrefixAdd(m_Cursor.Line, m_Cursor.Line, Prefix)
@@ -2947,6 +2948,7 @@ Partial Public Class CodeBox
             If Not Edit.Type = EditType.None Then
                 AddUndo(Edit)
                 m_Cursor = Edit.NewPosition
+                m_Selection = New TextRange(Edit.NewRange)
             End If
         Else
             Edit = DoPrefixRemove(m_Cursor.Line, m_Cursor.Line, Prefix)

@@ -150,7 +150,7 @@ Module Export
     Public Function LogText() As String
         Dim Table As New ExportTable("Log", "Severity", "Section", "Title", "Description", "Line")
         For Each Entry As LogEntry In BuildTables.Log
-            Table.Rows.Add({Entry.Severity.ToString(), Entry.Section, Entry.Title, Entry.Description, If(Entry.Line = 0, "", CStr(Entry.Line))})
+            Table.Rows.Add({Entry.Severity.ToString(), Entry.Section, Entry.Title, Entry.Description, WindowLog.LineText(Entry.Line)})
         Next
         Return AlignedText(Table)
     End Function
@@ -241,7 +241,10 @@ Module Export
     End Function
 
     Private Function YACCName(ByVal Item As SymbolBuild) As String
-        If Item.Type = SymbolType.Nonterminal Then Return Item.Name.Replace(" "c, "_"c).Replace("-"c, "_"c)
+        If Item.Type = SymbolType.Nonterminal Then
+            Dim Name As String = Item.Name.Replace(" "c, "_"c).Replace("-"c, "_"c)
+            Return If(BuildTables.FindSymbol(Name, SymbolType.Content) Is Nothing, Name, Name & "_")
+        End If
         If Item.Name.Length = 1 Then Return "'" & If(Item.Name = "'" Or Item.Name = "\", "\" & Item.Name, Item.Name) & "'"
         If Item.IsPlainName() Then Return Item.Name
         Return "T" & Item.TableIndex

@@ -396,7 +396,7 @@ Partial Public Class WindowMain
     ''' title, unmodified, and the build back on its first step.
     ''' </summary>
     Private Sub ShowReplacedGrammar(ByVal Path As String)
-        frmGrammar.Show()
+        BuilderUI.ShowGrammar()
         frmGrammar.txtGrammar.ClearHighlight()
         frmGrammar.txtGrammar.GoToLine(0)
         GrammarFileName = Path
@@ -725,6 +725,7 @@ Partial Public Class WindowMain
         Dim Index As Integer
         With frmGrammar.txtGrammar
             If Not Integer.TryParse(Answer.Trim, Index) OrElse Index < 0 OrElse Index >= .LineCount Then Return False
+            BuilderUI.ShowGrammar()
             .GoToLine(Index)
             .Focus()
         End With

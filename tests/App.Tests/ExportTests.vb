@@ -159,6 +159,7 @@ Public Class ExportTests
         Dim Words As SymbolBuild = Add("Two Words", SymbolType.Content)
         Rule(BuildTables.Symbol(12), Words)
         Rule(Add("Empty", SymbolType.Nonterminal))
+        Rule(Add("Identifier", SymbolType.Nonterminal), BuildTables.Symbol(2))
         Assert.Equal(String.Join(vbCrLf,
             "/* Expr */", "",
             "%token Identifier",
@@ -169,6 +170,7 @@ Public Class ExportTests
             "T : T '*' F", "  | F", "  ;", "",
             "F : '(' E ')'", "  | Identifier", "  | T13", "  ;", "",
             "Empty : /* empty */", "      ;", "",
+            "Identifier_ : Identifier", "            ;", "",
             "%%", ""), Export.YACC())
     End Sub
 
@@ -207,7 +209,7 @@ Public Class ExportTests
         Assert.StartsWith("Details   LALR     LALR Tables Created  12 states, 0 shift-reduce", Lines(4))
         Assert.StartsWith("Details   DFA      DFA Tables Created", Lines(5))
         Assert.StartsWith("Warning   Grammar  Unused terminal      The terminal X is not used.  ", Lines(6))
-        Assert.EndsWith("  7", Lines(6))
+        Assert.EndsWith("  6", Lines(6))
         Assert.Equal(Lines(1).IndexOf("Line"), Lines(6).Length - 1)
     End Sub
 

@@ -134,10 +134,21 @@ Public Class FileEditSearchTests
         Main.menuEditUnindent.PerformClick()
         Main.menuEditUncomment.PerformClick()
         Assert.Equal("a" & vbCrLf & "b" & vbCrLf, Grammar().Text)
+        ' The selection still holds both shortened lines.
+        Main.menuEditComment.PerformClick()
+        Assert.Equal("!a" & vbCrLf & "!b" & vbCrLf, Grammar().Text)
+        Main.menuEditUncomment.PerformClick()
         Main.menuEditUndo.PerformClick()
         Assert.Equal("!a" & vbCrLf & "!b" & vbCrLf, Grammar().Text)
         Main.menuEditRedo.PerformClick()
         Assert.Equal("a" & vbCrLf & "b" & vbCrLf, Grammar().Text)
+        Main.menuEditSelectAll.PerformClick()
+        Main.menuEditIndent.PerformClick()
+        Dim Indented As String = Grammar().Text
+        Main.menuEditUndo.PerformClick()
+        Main.menuEditRedo.PerformClick()
+        Assert.Equal(Indented, Grammar().Text)
+        Main.menuEditUndo.PerformClick()
 
         ' Another window's editor, once it has the focus, takes the Edit menu.
         Dim Other As New Form With {.MdiParent = Main}
