@@ -70,6 +70,7 @@ Partial Public Class CodeTable
     Private m_Graphics As Graphics                      ''Temporary DC used for measuring strings
 
     Private m_Populating As Boolean                     ''Currently populating table object, freeze updating/refresh until done
+    Private m_PopulateFrom As Integer                   ''First row EndPopulate measures: the row count at BeginPopulate, lowered by adds before it
 #End Region
 
 #Region " CONSTRUCTOR "
@@ -453,6 +454,8 @@ Partial Public Class CodeTable
             UpdateContentWidth(Me.m_Rows.Item(Index))
             CalcColumnMetrics()
             RefreshTable()
+        Else
+            m_PopulateFrom = Math.Min(m_PopulateFrom, Index)
         End If
 
     End Sub
@@ -848,10 +851,11 @@ Partial Public Class CodeTable
                 Col = Me.m_Columns(i)
                 IndexLeft = IndexLeft + Col.Width
                 If IndexLeft > g.ClipBounds.Left Then
-                    ' ColorSelected is passed as PlainText, so selected rows are drawn without
-                    ' keyword colours. A cell is drawn only if its right edge passes the clip's
-                    ' left edge. The loop ends once a column starts past the clip's right edge.
-                    DrawCell(g, .Item(i), Col, RowStyle, ColorSelected, DrawTop, IndexLeft - Col.Width, Col.Width, Me.m_RowHeight)
+                    ' Selected rows, and rows given a text colour of their own (not the default
+                    ' black), are drawn as plain text, without keyword colours. A cell is drawn
+                    ' only if its right edge passes the clip's left edge. The loop ends once a
+                    ' column starts past the clip's right edge.
+                    DrawCell(g, .Item(i), Col, RowStyle, ColorSelected Or .Style.ForeColor <> Color.Black, DrawTop, IndexLeft - Col.Width, Col.Width, Me.m_RowHeight)
                 End If
                 i = i + 1
             End While
@@ -1687,15 +1691,17 @@ Partial Public Class CodeTable
     Public Sub BeginPopulate()
         ' Until EndPopulate, row adds and column changes skip measuring, layout and repaint.
         m_Populating = True
+        m_PopulateFrom = m_Rows.Count
     End Sub
     Public Sub EndPopulate()
         Dim i As Integer
 
-        ' Rows added while populating were not measured by NotifyRowAdded, so every row is
-        ' measured here before the metrics and repaint.
+        ' Rows added while populating were not measured by NotifyRowAdded, so they are measured
+        ' here before the metrics and repaint. The rows before them were measured already, and
+        ' ContentWidth is a running maximum, so a long list costs only its new rows.
         Me.m_Populating = False
 
-        For i = 0 To Me.m_Rows.Count - 1
+        For i = m_PopulateFrom To Me.m_Rows.Count - 1
             UpdateContentWidth(Me.m_Rows.Item(i))
         Next
 

@@ -184,8 +184,8 @@ Public Class ColorScheme
     End Property
 
     ''' <summary>
-    ''' Makes the scheme the current one, remembers its name, colours the grammar editor with it
-    ''' and refills every window.
+    ''' Makes the scheme the current one, remembers its name, colours the grammar editor and every
+    ''' window's tables and editors with it and refills every window.
     ''' </summary>
     Public Shared Sub Choose(ByVal Scheme As ColorScheme)
         Current = Scheme
@@ -205,11 +205,13 @@ Public Class ColorScheme
     ''' <summary>
     ''' Gives every CodeTable on the form the scheme's report colours: the table's background, grid
     ''' and column headers, and in each cell 'literals', &lt;nonterminals&gt;, {set names}, the LR
-    ''' item's marker, terminal names and other text.
+    ''' item's marker, terminal names and other text. Every editor on it gets the editor colours.
     ''' </summary>
     Public Sub ColorTables(ByVal Parent As Control)
         For Each Child As Control In Parent.Controls
-            If TypeOf Child Is CodeTable Then
+            If TypeOf Child Is CodeBox Then
+                ColorEditor(CType(Child, CodeBox))
+            ElseIf TypeOf Child Is CodeTable Then
                 Dim Table As CodeTable = CType(Child, CodeTable)
                 Table.TableBackColor = Item("ReportBack")
                 Table.GridColumnColor = Item("ReportBorder")

@@ -11,6 +11,7 @@ Partial Class WindowMultiFileTest
     ''' Parses the folder's files and fills the table and the summary.
     ''' </summary>
     Public Sub RunTest()
+        tblResults.ClearRows()
         If Not IO.Directory.Exists(txtFolder.Text) Then
             lblSummary.Text = "There is no folder " & txtFolder.Text & "."
             Return
@@ -18,7 +19,6 @@ Partial Class WindowMultiFileTest
         Dim Passed As Integer = 0, Failed As Integer = 0
         With tblResults
             .BeginPopulate()
-            .ClearRows()
             For Each Item As KeyValuePair(Of String, TestAction) In TestEngine.ParseFolder(txtFolder.Text, txtExtension.Text)
                 If Item.Value.Kind = TestActionKind.Accept Then
                     Passed += 1

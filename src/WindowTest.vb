@@ -22,7 +22,6 @@ Public Class WindowTest
     ''' </summary>
     Public Tree As ParseNode
     Private m_Result As String = ""
-    Private m_RefreshTime As TimeSpan
     Private m_Running As Boolean
 
     ''' <summary>
@@ -43,11 +42,13 @@ Public Class WindowTest
     End Sub
 
     ''' <summary>
-    ''' A run whose tables were rebuilt or dropped ends; the header follows the tables.
+    ''' A run whose tables were rebuilt or dropped ends; the header and the Test menu and toolbar
+    ''' follow the tables and the window.
     ''' </summary>
     Public Sub UpdateData() Implements IUpdateForm.UpdateData
         If Parser IsNot Nothing AndAlso Parser.TablesChanged() Then EndRun("Stopped: the tables changed")
         ShowHeader()
+        RefreshControls()
     End Sub
 
 #End Region
@@ -108,7 +109,6 @@ Public Class WindowTest
         ShowTree()
         txtTest.ClearHighlight()
         m_Result = ""
-        m_RefreshTime = TimeSpan.Zero
         Parser = New TestParser(txtTest.Text)
         RefreshControls()
         Return True
@@ -146,21 +146,19 @@ Public Class WindowTest
     End Function
 
     ''' <summary>
-    ''' Performs actions for 50 ms plus as long as the list took to refresh after the last batch, so
-    ''' that a long list, which the table measures whole at each refresh, still fills in linear time.
+    ''' Performs actions for 50 ms; the refresh measures only the rows the batch added, so a batch
+    ''' and its refresh stay short however long the list is, and Pause and Stop come soon.
     ''' The timer waits again from the end of the batch, which leaves the window time for its input.
     ''' </summary>
     Private Sub tmrParse_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrParse.Tick
         tmrParse.Stop()
-        Dim Until As Date = Now.AddMilliseconds(50) + m_RefreshTime
+        Dim Until As Date = Now.AddMilliseconds(50)
         tblActions.BeginPopulate()
         Do While Running() AndAlso Now < Until
             PerformAction()
         Loop
-        Dim Began As Date = Now
         tblActions.EndPopulate()
         tblActions.EnsureRowVisible(tblActions.Rows.Count - 1)
-        m_RefreshTime = Now - Began
         If Running() Then tmrParse.Start()
     End Sub
 

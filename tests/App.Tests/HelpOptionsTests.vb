@@ -290,6 +290,7 @@ Public Class HelpOptionsTests
                 Wizard.txtFolder.Text = IO.Path.Combine(Folder, "missing")
                 Wizard.RunTest()
                 Assert.StartsWith("There is no folder", Wizard.lblSummary.Text)
+                Assert.Equal(0, Wizard.tblResults.Rows.Count)
             End Using
         Finally
             IO.Directory.Delete(Folder, True)

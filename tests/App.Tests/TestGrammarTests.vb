@@ -219,6 +219,7 @@ Public Class TestGrammarTests
             Main.menuTest.PerformClick()
             Assert.False(Main.menuTestSave.Enabled)
             Main.tsbTestShow.PerformClick()
+            Assert.True(Main.tsbTestSave.Enabled)
             BuilderUI.frmTest.txtTest.Text = "a * b"
 
             Main.tsbTestParseAll.PerformClick()
@@ -250,6 +251,36 @@ Public Class TestGrammarTests
             BuilderUI.frmTest.StepOnce()
             Assert.EndsWith("Build the tables (Analyze, LALR, DFA) before testing", BuilderUI.frmTest.lblHeader.Text)
         Finally
+            Main.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' On a long input, a batch of Parse All and its refresh stay short however long the list is,
+    ''' so a Pause that comes as the list passes 60,000 rows (from a timer, as a key would) halts
+    ''' the run within a second, well before its end.
+    ''' </summary>
+    <Fact>
+    Public Sub PauseTakesEffectSoonOnALongInput()
+        BuildExpressionGrammar()
+        Dim Main As WindowMain = StartMain()
+        Dim Clock As New Timer With {.Interval = 10}
+        Try
+            Main.menuWindowTest.PerformClick()
+            BuilderUI.frmTest.txtTest.Text = String.Concat(Enumerable.Repeat("a + 12 * (b + 3) +" & vbCrLf, 3000)) & "a"
+            Dim Last As Date = Now, Longest As TimeSpan = TimeSpan.Zero
+            AddHandler Clock.Tick, Sub()
+                                       If Now - Last > Longest Then Longest = Now - Last
+                                       Last = Now
+                                       If BuilderUI.frmTest.tblActions.Rows.Count >= 60000 Then Main.menuTestPause.PerformClick()
+                                   End Sub
+            Clock.Start()
+            Main.menuTestParseAll.PerformClick()
+            WaitWhileRunning()
+            Assert.NotNull(BuilderUI.frmTest.Parser)
+            Assert.InRange(Longest.TotalMilliseconds, 0, 1000)
+        Finally
+            Clock.Dispose()
             Main.Close()
         End Try
     End Sub
@@ -319,6 +350,7 @@ Public Class TestGrammarTests
         Try
             IO.File.WriteAllText(IO.Path.Combine(Folder, "Input.txt"), "a +" & vbLf & vbTab & "b")
             Assert.True(Main.OpenTestFile(IO.Path.Combine(Folder, "Input.txt")))
+            Assert.True(Main.tsbTestSave.Enabled)
             Assert.Equal("a +" & vbCrLf & "    b" & vbCrLf, BuilderUI.frmTest.txtTest.Text)
             Assert.StartsWith("Input.txt - Ready", BuilderUI.frmTest.lblHeader.Text)
             Assert.False(Main.OpenTestFile(IO.Path.Combine(Folder, "Missing.txt")))
@@ -327,6 +359,8 @@ Public Class TestGrammarTests
 
             Assert.Same(BuilderUI.frmTest.txtTest, Main.FocusedEditor())
             Main.FocusedEditor().Insert("c * ")
+            Main.tsbTestSave.PerformClick()
+            Assert.Equal({"c * a +", "    b"}, IO.File.ReadAllLines(IO.Path.Combine(Folder, "Input.txt")))
             Assert.True(Main.SaveTestFile(IO.Path.Combine(Folder, "Saved.txt")))
             Assert.Equal({"c * a +", "    b"}, IO.File.ReadAllLines(IO.Path.Combine(Folder, "Saved.txt")))
             Assert.StartsWith("Saved.txt", BuilderUI.frmTest.lblHeader.Text)
