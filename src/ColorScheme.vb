@@ -184,16 +184,13 @@ Public Class ColorScheme
     End Property
 
     ''' <summary>
-    ''' Makes the scheme the current one, remembers its name, colours the grammar editor and every
-    ''' window's tables and editors with it and refills every window.
+    ''' Makes the scheme the current one, remembers its name, gives the grammar's keywords its
+    ''' colours, colours every window's tables and editors with it and refills every window.
     ''' </summary>
     Public Shared Sub Choose(ByVal Scheme As ColorScheme)
         Current = Scheme
         My.Settings.ColorSchemeName = Scheme.Name
-        If BuilderUI.frmGrammar IsNot Nothing Then
-            Scheme.ColorEditor(BuilderUI.frmGrammar.txtGrammar)
-            BuilderUI.frmGrammar.LoadKeywords(Scheme)
-        End If
+        If BuilderUI.frmGrammar IsNot Nothing Then BuilderUI.frmGrammar.LoadKeywords(Scheme)
         If BuilderUI.frmMain IsNot Nothing Then
             For Each Child As Form In BuilderUI.frmMain.MdiChildren
                 Scheme.ColorTables(Child)

@@ -84,10 +84,10 @@ Module DFABuild
         BuildTables.InitialDFAState = 0
         NFA.Clear()
 
-        Dim Errors As Integer = BuildTables.Log.Where(Function(Entry) Entry.Section = "DFA" And Entry.Severity = LogSeverity.Error).Count()
+        Dim Failed As Boolean = BuilderApp.StepFailed("DFA")
         Dim Warnings As Integer = BuildTables.Log.Where(Function(Entry) Entry.Section = "DFA" And Entry.Severity = LogSeverity.Warning).Count()
         BuildTables.LogAdd(LogSeverity.Details, "DFA", "DFA Tables Created", BuildTables.DFA.Count & " states over " & BuildTables.DFACharSet.Count & " character sets.")
-        If Errors > 0 Then
+        If Failed Then
             BuilderApp.State = BuilderApp.BuildState.DFAError
         ElseIf BuilderApp.StepFailed("LALR") Then
             BuilderApp.State = BuilderApp.BuildState.LALRError
@@ -98,7 +98,7 @@ Module DFABuild
         Else
             BuilderApp.State = BuilderApp.BuildState.DFAReady
         End If
-        Return Errors = 0
+        Return Not Failed
     End Function
 
     Private Function NewState() As Integer

@@ -15,8 +15,9 @@ Module LALRBuild
     ''' <summary>
     ''' Refills BuildTables.LALR, InitialLALRState and each nonterminal's Nullable and First from the
     ''' analyzed grammar, logs conflicts and sets the build state to LALRReady, LALRWarning or
-    ''' LALRError, or keeps the DFA step's error, or Complete when the DFA tables exist. Returns False, leaving the state alone, when the grammar is not analyzed without
-    ''' errors; False also when a reduce-reduce conflict made it LALRError.
+    ''' LALRError, or keeps the DFA step's error, or Complete when the DFA tables exist. Returns
+    ''' False, leaving the state alone, when the grammar is not analyzed without errors; False also
+    ''' when a reduce-reduce conflict made it LALRError.
     ''' </summary>
     Public Function CreateTables() As Boolean
         BuildTables.Log.RemoveAll(Function(Entry) Entry.Section = "LALR")
