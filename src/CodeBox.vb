@@ -1,4 +1,4 @@
-Option Compare Text
+﻿Option Compare Text
 
 Imports System.Text
 
@@ -373,7 +373,7 @@ Partial Public Class CodeBox
             Set(ByVal value As Short)
                 If value >= 1 Then
                     m_Limit = value
-                    DeleteOverLimit(value)
+                    DeleteOverLimit(Me.Count)
                 End If
             End Set
         End Property
@@ -448,15 +448,18 @@ Partial Public Class CodeBox
             Dim w As Integer
             Dim g As Graphics
             Dim i As Integer
+            Dim Old As Bitmap
 
             Try
 
                 w = CharWidth * Chars.Count
+                Old = Picture
                 If w > 0 And CharHeight > 0 Then
                     Picture = New Bitmap(w, CharHeight)
                 Else
                     Picture = New Bitmap(1, 1)
                 End If
+                If Old IsNot Nothing Then Old.Dispose()
 
                 g = Graphics.FromImage(Picture)
                 g.Clear(BackColor)
@@ -475,6 +478,7 @@ Partial Public Class CodeBox
 
                     x += CharWidth
                 Next
+                g.Dispose()
 
             Catch ex As Exception
                 ' Drawing errors are swallowed, and Picture keeps whatever was assigned before the
@@ -1187,11 +1191,11 @@ Partial Public Class CodeBox
             Do While y <= g.ClipBounds.Bottom And Line < m_Lines.Count
                 Select Case m_LineNumberFormat
                     Case LineNumbering.Left
-                        s = Line
+                        s = Line + m_NumberBase
                     Case LineNumbering.Right
-                        s = CStr(Line).PadLeft(m_MaxNumberWidth, " "c)
+                        s = CStr(Line + m_NumberBase).PadLeft(m_MaxNumberWidth, " "c)
                     Case LineNumbering.RightZeros
-                        s = CStr(Line).PadLeft(m_MaxNumberWidth, "0"c)
+                        s = CStr(Line + m_NumberBase).PadLeft(m_MaxNumberWidth, "0"c)
                     Case Else
                         s = ""
                 End Select
@@ -1419,9 +1423,9 @@ Partial Public Class CodeBox
         vsText.SuspendLayout()
 
         If Not m_LineNumberFormat = LineNumbering.None Then
-            ' The width is the digit count of the highest index, but at least LineNumberWidth. For
-            ' example, 1000 lines gives "999", which is 3 digits.
-            m_MaxNumberWidth = CStr(m_Lines.Count - 1).Length
+            ' The width is the digit count of the highest number shown, but at least
+            ' LineNumberWidth. For example, 1000 lines from NumberBase 0 give "999", 3 digits.
+            m_MaxNumberWidth = CStr(m_Lines.Count - 1 + m_NumberBase).Length
             If m_MaxNumberWidth < m_LineNumberWidth Then
                 m_MaxNumberWidth = m_LineNumberWidth
             End If
@@ -1699,7 +1703,7 @@ Partial Public Class CodeBox
         Dim Done As Boolean = False
         Do While i < Text.Count() And Not Done
             Select Case Text.Chars(i)
-                Case Chr(8)
+                Case vbTab
                     Indent += NextTabPadding(Indent)
                 ' A space or Chr(160) counts as one column, and any other character ends the
                 ' indent.
@@ -1988,7 +1992,7 @@ Partial Public Class CodeBox
                     End If
 
                 Case Keys.A 'Select All
-                    SelectLines(0, m_Lines.Count - 1)
+                    m_Selection = SelectLines(0, m_Lines.Count - 1)
                     Behave = KeyBehavior.Update
 
                 Case Keys.PageDown
@@ -2000,12 +2004,13 @@ Partial Public Class CodeBox
                     Behave = KeyBehavior.Update
 
                 Case Keys.End
-                    ' Ctrl+End and Ctrl+Home change only the line, and the column is kept.
-                    m_Cursor.Line = m_Lines.Count - 1
+                    ' Ctrl+End and Ctrl+Home change only the line, and the column is kept as far as
+                    ' the line reaches.
+                    m_Cursor = BoundPosition(New TextPosition(m_Lines.Count - 1, m_Cursor.Column))
                     Behave = KeyBehavior.Update
 
                 Case Keys.Home
-                    m_Cursor.Line = 0
+                    m_Cursor = BoundPosition(New TextPosition(0, m_Cursor.Column))
                     Behave = KeyBehavior.Update
 
                 Case Keys.ControlKey
@@ -2151,7 +2156,7 @@ Partial Public Class CodeBox
         If Position.Column < 0 Then
             Position.Line -= 1
             Position.Column = 100000
-        ElseIf Position.Column > m_Lines(Position.Line).Length Then
+        ElseIf LineChange = 0 AndAlso Position.Column > m_Lines(Position.Line).Length Then
             Position.Line += 1
             Position.Column = 0
         End If
@@ -2174,6 +2179,7 @@ Partial Public Class CodeBox
             Dim Sel As EditAction = DoDelete(m_Selection)
             If Not Sel.Type = EditType.None Then
                 AddUndo(Sel)
+                m_Cursor = Sel.NewPosition
                 m_Selection.Clear()
             End If
         Else
@@ -2753,6 +2759,8 @@ Partial Public Class CodeBox
             If Not s = "" Then
                 m_Lines.Add(s)
             End If
+            ' The cursor stays where it was as far as the new text reaches.
+            m_Cursor = BoundPosition(m_Cursor)
 
             If Not m_Populating Then
                 RefreshText()
@@ -3030,13 +3038,13 @@ Partial Public Class CodeBox
 
     Public Function SaveFile(ByVal Path As String, ByVal Encoding As System.Text.Encoding) As Boolean
         Try
-            Dim s As System.IO.TextWriter = New System.IO.StreamWriter(Path, False, Encoding)
-            Dim i As Integer
-            For i = 0 To m_Lines.Count - 1
-                ' WriteLine ends every line with a newline, including the last.
-                s.WriteLine(m_Lines(i))
-            Next
-            s.Close()
+            Using s As System.IO.TextWriter = New System.IO.StreamWriter(Path, False, Encoding)
+                Dim i As Integer
+                For i = 0 To m_Lines.Count - 1
+                    ' WriteLine ends every line with a newline, including the last.
+                    s.WriteLine(m_Lines(i))
+                Next
+            End Using
             Return True
         Catch ex As Exception
             Return False
@@ -3382,7 +3390,7 @@ Partial Public Class CodeBox
                 End If
 
 
-            Loop Until Contains Or m_FindPos.Line <= StartLine
+            Loop Until Contains Or m_FindPos.Line = StartLine
 
         End If
 
@@ -3436,6 +3444,7 @@ Partial Public Class CodeBox
             ' Searching resumes after the replacement text, so the next FindNext does not rescan
             ' it.
             m_FindPos = EditReplace(Replace, m_Highlight)
+            Return True
         End If
 
     End Function
@@ -3446,6 +3455,7 @@ Partial Public Class CodeBox
     Public Function FindReplaceAll(ByVal [Find] As String, ByVal Replace As String, ByVal CaseSensitive As Boolean) As Integer
         Dim i As Integer
         Dim ret As Integer
+        Dim From As TextPosition
 
         i = 0
         If AllowMethodEdit() Then
@@ -3454,8 +3464,10 @@ Partial Public Class CodeBox
             m_FindPos = New TextPosition(0, 0)
             Do
                 ' CInt(True) is -1 and CInt(False) is 0, so the loop continues while FindNext
-                ' succeeds.
+                ' succeeds and has not wrapped round to the text already replaced.
+                From = m_FindPos
                 ret = CInt(FindNext([Find], CaseSensitive))
+                If m_Highlight.FirstPos < From Then ret = 0
                 If ret <> 0 Then
                     FindReplace(Replace)
                     i += 1

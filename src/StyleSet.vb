@@ -146,7 +146,9 @@ Partial Public Class KeywordSet
                         Select Case Reader.NextChar()
                             Case "-"
                                 Reader.Read() 'Discard the dash
-                                C = Reader.Read()
+                                ' A dash first in the group, or last before its bracket, stands
+                                ' for itself, and what follows it is left to be read.
+                                If Reader.NextChar() <> "]" And Characters.Count >= 1 Then C = Reader.Read() Else C = ""
                                 If C <> "" And Characters.Count >= 1 Then
                                     ' A range extends from the last character already collected:
                                     ' "[a-c]" collects "a", then adds "b" and "c". A range whose

@@ -46,6 +46,12 @@ Public Class EditorTests
         Assert.Single(Pieces)
         Assert.Null(Pieces(0).Type)
         Assert.Empty(Words.Parse(""))
+
+        ' A dash first or last in a character group stands for itself.
+        Dim Signs As New KeywordSet
+        Signs.Add("[a-]", System.Drawing.Color.Blue, "Sign")
+        Signs.Add("[-+][0-9]*", System.Drawing.Color.Red, "Signed")
+        Assert.Equal("Signed|Sign|Sign", String.Join("|", Signs.Parse("+12a-").Select(Function(p) p.Type?.Name)))
     End Sub
 
     <Fact>
@@ -59,6 +65,42 @@ Public Class EditorTests
 
         Box.Undo()
         Assert.Equal("a" & vbCrLf & "b" & vbCrLf & "c" & vbCrLf, Box.Text)
+    End Sub
+
+    <Fact>
+    Public Sub KeysKeepTheCursorOnTheText()
+        Dim Box As New CodeBox
+        Box.Text = "abcdef" & vbCrLf & "ab" & vbCrLf & "abcdef"
+        Dim Press = Sub(Key As Keys) GetType(CodeBox).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Box, New Object() {New KeyEventArgs(Key)})
+        Dim Type = Sub(Ch As Char) GetType(CodeBox).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Box, New Object() {New KeyPressEventArgs(Ch)})
+
+        ' Down onto a shorter line stops at its end.
+        Press(Keys.End)
+        Press(Keys.Down)
+        Type("X"c)
+        Assert.Equal("abcdef|abX|abcdef", Box.Text.Replace(vbCrLf, "|").TrimEnd("|"c))
+
+        ' Ctrl+End from beyond the last line's end lands at that end.
+        Box.Text = "abcdef" & vbCrLf & "ab"
+        Press(Keys.Control Or Keys.Home)
+        Press(Keys.End)
+        Press(Keys.Control Or Keys.End)
+        Type("Y"c)
+        Assert.Equal("abcdef|abY", Box.Text.Replace(vbCrLf, "|").TrimEnd("|"c))
+
+        ' New text keeps the cursor within it, and Backspace on a selection leaves the cursor
+        ' where the text was taken out.
+        Box.Text = "abcdef"
+        Press(Keys.Home)
+        Press(Keys.Right)
+        Press(Keys.Shift Or Keys.ShiftKey)
+        Press(Keys.Shift Or Keys.End)
+        Press(Keys.Back)
+        Type("Z"c)
+        Assert.Equal("aZ" & vbCrLf, Box.Text)
+
+        Press(Keys.Control Or Keys.A)
+        Assert.Equal("aZ", Box.SelectionText)
     End Sub
 
     <Fact>

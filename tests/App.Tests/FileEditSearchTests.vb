@@ -220,12 +220,18 @@ Public Class FileEditSearchTests
         Find.txtFind.Text = "::="
         Find.btnFindNext.PerformClick()
         Assert.Equal("", Find.lblMessage.Text)
+        ' From below the only match the search goes on at the top.
+        Find.txtFind.Text = "x x"
+        Find.btnFindNext.PerformClick()
+        Find.txtFind.Text = "<A>"
+        Find.btnFindNext.PerformClick()
+        Assert.Equal("", Find.lblMessage.Text)
         Find.Close()
-        Assert.Equal("::=", BuilderUI.FindLast)
+        Assert.Equal("<A>", BuilderUI.FindLast)
 
         Main.menuSearchReplace.PerformClick()
         Dim Replace As WindowReplace = Main.OwnedForms.OfType(Of WindowReplace).Single(Function(f) Not f.IsDisposed)
-        Assert.Equal("::=", Replace.txtFind.Text)
+        Assert.Equal("<A>", Replace.txtFind.Text)
         Replace.txtFind.Text = "x"
         Replace.txtReplace.Text = "y"
         Replace.btnReplace.PerformClick()
