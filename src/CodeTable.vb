@@ -109,6 +109,7 @@ Partial Public Class CodeTable
         Me.m_HeaderPadding = 4
         Me.m_RowPadding = 4
         Me.m_ColumnPadding = 4
+        ComputeHeaderHeight()
         Me.m_SelectMode = SelectionMode.Highlight
         Me.m_ResizeColumn = -1
 
@@ -153,8 +154,9 @@ Partial Public Class CodeTable
 
     End Sub
     Private Sub ComputeHeaderHeight()
-        ' The header uses the control font, not the column fonts: 13 + 4 * 2 = 21. It is only
-        ' recomputed from the Font, ColumnPadding and HeaderPadding setters.
+        ' The header uses the control font, not the column fonts: 13 + 4 * 2 = 21. It is computed
+        ' when the control is created and again from the Font, ColumnPadding and HeaderPadding
+        ' setters.
         m_HeaderHeight = Me.Font.Height + m_HeaderPadding * 2
     End Sub
     Private Sub UpdateContentWidth(ByVal R As Row)
@@ -366,10 +368,11 @@ Partial Public Class CodeTable
         If IsRowVisible(Row) = False Then
             If Me.m_RowsDisplayed >= m_Rows.Count Then
                 Me.m_RowStart = 0
+            ElseIf Row < Me.m_RowStart Then
+                ' A row above the view becomes the top row; one below it becomes the bottom row.
+                Me.m_RowStart = Row
             Else
-                ' This start lies beyond the limit ComputeBoundries allows, so the next refresh
-                ' clamps it to Count - RowsDisplayed.
-                Me.m_RowStart = CInt(Me.m_Rows.Count - m_RowsDisplayed + 1)
+                Me.m_RowStart = Row - m_RowsDisplayed + 1
             End If
             ' While populating, only the start row changes. The clamp and repaint wait for the
             ' next refresh.
@@ -404,6 +407,8 @@ Partial Public Class CodeTable
                         R.SetSelected(Not R.Selected)
                     End If
                     If .Selected Then
+                        ' A row already held is taken out first, so it is counted and held once.
+                        Me.m_SelectedRows.Remove(R)
                         ' SelectMax 0 means no row stays selected, and 1 means a new selection
                         ' replaces the current one. Above that, a selection is undone once
                         ' SelectedRows already holds SelectMax rows.
@@ -1490,14 +1495,14 @@ Partial Public Class CodeTable
 
 #Region " get row and column based on pixels "
     Private Function GetRow(ByVal PixelY As Integer) As Integer
-        ' Y inside the first row height returns -1, which the click handlers treat as no row.
-        If PixelY < Me.m_RowHeight Then
+        ' Y inside the header returns -1, which the click handlers treat as no row.
+        If PixelY < Me.m_HeaderHeight Then
             Return -1
         End If
-        ' Row index counts from m_RowStart, with the first RowHeight band taken as the header.
-        ' With RowHeight 21, m_RowStart 10 and Y 50: Int(50 / 21) = 2, so 10 + 2 - 1 = 11. The
-        ' result is not bounded by Rows.Count.
-        Return CInt(Me.m_RowStart + Int(PixelY / Me.m_RowHeight) - 1)
+        ' Row index counts from m_RowStart, with the rows starting below the header. With
+        ' HeaderHeight 22, RowHeight 18, m_RowStart 10 and Y 50: Int(28 / 18) = 1, so 10 + 1 = 11.
+        ' The result is not bounded by Rows.Count.
+        Return CInt(Me.m_RowStart + Int((PixelY - Me.m_HeaderHeight) / Me.m_RowHeight))
     End Function
     ''-----------------------------------------------------------------------------
     '' PURPOSE: Get the column index based on an X and Y coordinance
@@ -1511,7 +1516,7 @@ Partial Public Class CodeTable
         GetColumn = -1
 
         ''Click is not in a row.. exit
-        If Y < m_RowHeight Then
+        If Y < m_HeaderHeight Then
             Exit Function
         End If
 
@@ -1539,7 +1544,7 @@ Partial Public Class CodeTable
         End Get
         Set(ByVal value As Integer)
             m_SelectMax = value
-            m_SelectedRows.Clear()
+            ClearAllSelected()
             RefreshTable()
         End Set
     End Property
@@ -1722,7 +1727,7 @@ Partial Public Class CodeTable
         V = Me.vsTable
         With V
             .SuspendLayout()
-            ' A negative count (client shorter than two rows) can't serve as LargeChange, so the
+            ' A negative count (client shorter than the header) can't serve as LargeChange, so the
             ' bar is disabled instead.
             If m_RowsDisplayed >= 0 Then
                 ' A scroll bar's highest reachable Value is Maximum - LargeChange + 1. With
@@ -1791,9 +1796,9 @@ Partial Public Class CodeTable
         ''------------------------------------------------------------------------
 
         If m_RowHeight > 0 Then
-            ' One row's height is subtracted for the header. A 196-pixel client with 21-pixel rows
-            ' gives Int(9.33) - 1 = 8 rows. When RowHeight is 0 the previous count is kept.
-            Me.m_RowsDisplayed = CInt(Int(picTable.ClientSize.Height / Me.m_RowHeight) - 1)
+            ' The header's height is subtracted first. A 196-pixel client with a 22-pixel header and
+            ' 18-pixel rows gives Int(9.67) = 9 rows. When RowHeight is 0 the previous count is kept.
+            Me.m_RowsDisplayed = CInt(Int((picTable.ClientSize.Height - Me.m_HeaderHeight) / Me.m_RowHeight))
         End If
 
         ' Clamp m_RowStart so the last page is full. With 20 rows and 8 displayed, a start of 15

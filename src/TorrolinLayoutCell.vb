@@ -604,6 +604,8 @@ Public Class TorrolinLayoutCell
                 g.DrawLine(LineShadow, Left, Top, Left, Bottom - 1)
                 g.DrawLine(LineLight, Right, Top, Right, Bottom)
         End Select
+        LineLight.Dispose()
+        LineShadow.Dispose()
     End Sub
 #End Region
 

@@ -301,17 +301,21 @@ Public Class TorrolinLayoutTable
         For I = 0 To Me.Controls.Count - 1
             If TypeOf Me.Controls.Item(I) Is TorrolinLayoutCell Then
                 Cell = CType(Me.Controls.Item(I), TorrolinLayoutCell)
-                ' A cell spanning several rows cuts the dividers between those rows at
-                ' Cell.Column, so no line is drawn through the cell. If the span runs past the
+                ' A cell spanning several rows cuts the dividers between those rows at every
+                ' column it spans, so no line is drawn through the cell. If the span runs past the
                 ' grid, the call lands on the unattached list from Item and has no effect.
                 If Cell.RowSpan > 1 Then
                     For Row = 0 To Cell.RowSpan - 2
-                        Me.m_RowLines.Item(Cell.Row + Row).RemovePoint(Cell.Column)
+                        For Col = 0 To Cell.ColumnSpan - 1
+                            Me.m_RowLines.Item(Cell.Row + Row).RemovePoint(Cell.Column + Col)
+                        Next Col
                     Next Row
                 End If
                 If Cell.ColumnSpan > 1 Then
                     For Col = 0 To Cell.ColumnSpan - 2
-                        Me.m_ColumnLines.Item(Cell.Column + Col).RemovePoint(Cell.Row)
+                        For Row = 0 To Cell.RowSpan - 1
+                            Me.m_ColumnLines.Item(Cell.Column + Col).RemovePoint(Cell.Row + Row)
+                        Next Row
                     Next Col
                 End If
             End If
@@ -746,12 +750,14 @@ Friend Class TableSpanSize
         ' increasing Seniority of settings
         Select Case Second.MeasureBy
             Case MeasureScale.Fixed
+                ' Percent units are no pixel size, so a first fixed cell starts from its own units.
+                If Me.MeasureBy <> MeasureScale.Fixed Then Me.MeasureUnits = 0
                 Me.MeasureBy = MeasureScale.Fixed
                 If Me.MeasureUnits < Second.MeasureUnits Then
                     Me.MeasureUnits = Second.MeasureUnits
                 End If
             Case MeasureScale.Percent
-                If Me.MeasureBy = MeasureScale.AutoSize Then
+                If Me.MeasureBy <> MeasureScale.Fixed Then
                     Me.MeasureBy = MeasureScale.Percent
                     If Me.MeasureUnits < Second.MeasureUnits Then
                         Me.MeasureUnits = Second.MeasureUnits

@@ -103,6 +103,20 @@ Public Class TestGrammarTests
         Return String.Join(" ", Found)
     End Function
 
+    ''' <summary>
+    ''' The left button pressed on a CodeTable's picture, 10 pixels in and Y down.
+    ''' </summary>
+    Private Shared Sub Press(ByVal Table As CodeTable, ByVal Y As Integer)
+        GetType(CodeTable).GetMethod("picTable_MouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Table, New Object() {Nothing, New MouseEventArgs(MouseButtons.Left, 1, 10, Y, 0)})
+    End Sub
+
+    ''' <summary>
+    ''' Where a CodeTable draws: "m_HeaderHeight" (rows start below it) or "m_RowHeight".
+    ''' </summary>
+    Private Shared Function Pixels(ByVal Table As CodeTable, ByVal Name As String) As Integer
+        Return CInt(GetType(CodeTable).GetField(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Table))
+    End Function
+
     Private Const ExpectedTree As String = "<Expr>|  <Expr>|    <Term>|      <Value>|        Identifier ""a""|  '+' ""+""|  <Term>|    <Term>|      <Value>|        Number ""2""|    '*' ""*""|    <Value>|      '(' ""(""|      <Expr>|        <Term>|          <Value>|            Identifier ""b""|      ')' "")""|"
 
     <Fact>
@@ -335,6 +349,31 @@ Public Class TestGrammarTests
             Main.menuTestTrim.PerformClick()
             Assert.False(Main.tsbTestTrim.Checked Or TestEngine.TrimReductions)
             Assert.Equal(ExpectedTree, TreeRows())
+
+            ' A press lands on the row drawn there: the tree's header is not as tall as its rows,
+            ' the action list is brought back to its first row, and a table given no font or
+            ' padding still has a header. A toggled row whose cell changes is held once.
+            Dim Tree As CodeTable = BuilderUI.frmTest.tblTree
+            Dim Header As Integer = Pixels(Tree, "m_HeaderHeight"), Height As Integer = Pixels(Tree, "m_RowHeight")
+            Press(Tree, Header + Height)
+            Assert.Same(Tree.Rows.Item(1), Tree.SelectedRows.Item(0))
+            Press(Tree, Header + 2 * Height - 1)
+            Assert.Same(Tree.Rows.Item(1), Tree.SelectedRows.Item(0))
+            Dim Actions As CodeTable = BuilderUI.frmTest.tblActions
+            Actions.EnsureRowVisible(0)
+            Press(Actions, Pixels(Actions, "m_HeaderHeight") + 1)
+            Assert.Same(Actions.Rows.Item(0), Actions.SelectedRows.Item(0))
+            Using Table As New CodeTable
+                Table.Columns.Add(New CodeTable.Column("Name"))
+                Table.Add("a")
+                Press(Table, 2)
+                Assert.Equal(0, Table.SelectedRows.Count)
+            End Using
+            Tree.Mode = CodeTable.SelectionMode.Toggle
+            Tree.SelectMax = 2
+            Press(Tree, Header + 1)
+            Tree.Rows.Item(0).Item(1) = "<Expr>"
+            Assert.Equal(1, Tree.SelectedRows.Count)
         Finally
             Main.Close()
             IO.File.Delete(Path)

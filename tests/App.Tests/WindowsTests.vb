@@ -53,6 +53,18 @@ Public Class WindowsTests
             Main.tsbShowGrammar.PerformClick()
             Assert.True(BuilderUI.frmGrammar.Visible)
             Assert.Same(BuilderUI.frmGrammar, Main.ActiveMdiChild)
+
+            ' The Test window's layout: in its first column the larger percent wins, though the
+            ' smaller comes first, and a fixed cell after a percent one takes its own pixels.
+            Main.menuWindowTest.PerformClick()
+            With BuilderUI.frmTest
+                .cellActions.WidthUnits = 80
+                Assert.Equal(CInt(80 / 100 * (.ltMain.DisplayRectangle.Width - .ltMain.ColumnSpacing)), .cellInput.Width)
+                .cellInput.WidthUnits = 90
+                .cellActions.WidthScale = MeasureScale.Fixed
+                .cellActions.WidthUnits = 70
+                Assert.Equal(70, .cellInput.Width)
+            End With
         Finally
             AnalyzeTests.CloseMain(Main)
         End Try
