@@ -1,8 +1,8 @@
 Option Compare Text
 
 ''' <summary>
-''' Analyze the Grammar (J16): the reader, the checks, the set arithmetic and the state panel that
-''' runs it (J35's first step, J36, J21).
+''' Analyze the Grammar: the reader, the checks, the set arithmetic and the state panel that
+''' runs it.
 ''' </summary>
 Public Class AnalyzeTests
 

@@ -1,7 +1,7 @@
 Option Compare Text
 
 ''' <summary>
-''' The DFA step (J18) and its window, on tables that a small fixture fills as Analyze would.
+''' The DFA step and its window, on tables that a small fixture fills as Analyze would.
 ''' </summary>
 Public Class DFATests
     Inherits TableFixture

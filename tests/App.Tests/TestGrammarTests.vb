@@ -1,8 +1,8 @@
 Option Compare Text
 
 ''' <summary>
-''' The Test window and its engine (J26 Test Grammar, J28-J30, J10 on the test input), on an
-''' expression grammar whose tables a fixture fills as Analyze would and the LALR and DFA steps build.
+''' The Test window and its engine, on an expression grammar whose tables a fixture fills as Analyze
+''' would and the LALR and DFA steps build.
 ''' </summary>
 Public Class TestGrammarTests
     Inherits TableFixture

@@ -3,7 +3,7 @@ Option Compare Text
 Imports System.Reflection
 
 ''' <summary>
-''' The table windows (J26) and the information windows a double-click opens (J27).
+''' The table windows and the information windows a double-click opens.
 ''' </summary>
 Public Class WindowsTests
 
