@@ -286,9 +286,8 @@ Public Class TorrolinLayoutCell
 #End Region
 
     'Sets the bounds of all the child controls.
-    'UPGRADE_NOTE: ControlObject was upgraded to ControlObject_Renamed. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="A9E4979A-37FA-4718-9994-97DD76ED70A7"'
     Friend Sub AlignControls()
-        Dim ControlObject_Renamed As System.Windows.Forms.Control
+        Dim ControlObject As System.Windows.Forms.Control
         Dim ControlLeft, ControlTop, ControlWidth, ControlHeight As Integer
         Dim ResetDock As Boolean
         Dim i As Short
@@ -298,25 +297,25 @@ Public Class TorrolinLayoutCell
         ' base Panel rectangle.
         rPanel = DisplayRectangle()
         For i = 0 To Controls.Count - 1
-            ControlObject_Renamed = Controls.Item(i)
+            ControlObject = Controls.Item(i)
             ResetDock = False
 
             Select Case m_AlignH
                 Case AlignHorizontal.Left
                     ControlLeft = rPanel.Left
-                    ControlWidth = ControlObject_Renamed.Width
+                    ControlWidth = ControlObject.Width
                     ResetDock = True
                 Case AlignHorizontal.Center
                     ' The "/" division is floating point and is rounded to even when stored as
                     ' Integer. A panel 100 wide and a control 51 wide give 49 / 2 = 24.5, which
                     ' becomes 24. A control wider than the panel gets a left edge before the
                     ' panel's left edge.
-                    ControlLeft = rPanel.Left + (rPanel.Width - ControlObject_Renamed.Width) / 2
-                    ControlWidth = ControlObject_Renamed.Width
+                    ControlLeft = rPanel.Left + (rPanel.Width - ControlObject.Width) / 2
+                    ControlWidth = ControlObject.Width
                     ResetDock = True
                 Case AlignHorizontal.Right
-                    ControlLeft = rPanel.Left + (rPanel.Width - ControlObject_Renamed.Width)
-                    ControlWidth = ControlObject_Renamed.Width
+                    ControlLeft = rPanel.Left + (rPanel.Width - ControlObject.Width)
+                    ControlWidth = ControlObject.Width
                     ResetDock = True
                 Case AlignHorizontal.Fill
                     ControlLeft = rPanel.Left
@@ -325,41 +324,41 @@ Public Class TorrolinLayoutCell
                 ' Manual keeps the child's own position and size. Dock is left alone only when
                 ' both axes are Manual.
                 Case AlignHorizontal.Manual
-                    ControlLeft = ControlObject_Renamed.Left
-                    ControlWidth = ControlObject_Renamed.Width
+                    ControlLeft = ControlObject.Left
+                    ControlWidth = ControlObject.Width
             End Select
 
             Select Case m_AlignV
                 Case AlignVertical.Top
                     ControlTop = rPanel.Top
-                    ControlHeight = ControlObject_Renamed.Height
+                    ControlHeight = ControlObject.Height
                     ResetDock = True
                 Case AlignVertical.Middle
-                    ControlTop = rPanel.Top + (rPanel.Height - ControlObject_Renamed.Height) / 2
-                    ControlHeight = ControlObject_Renamed.Height
+                    ControlTop = rPanel.Top + (rPanel.Height - ControlObject.Height) / 2
+                    ControlHeight = ControlObject.Height
                     ResetDock = True
                 Case AlignVertical.Bottom
-                    ControlTop = rPanel.Top + (rPanel.Height - ControlObject_Renamed.Height)
-                    ControlHeight = ControlObject_Renamed.Height
+                    ControlTop = rPanel.Top + (rPanel.Height - ControlObject.Height)
+                    ControlHeight = ControlObject.Height
                     ResetDock = True
                 Case AlignVertical.Fill
                     ControlTop = rPanel.Top
                     ControlHeight = rPanel.Height
                     ResetDock = True
                 Case AlignVertical.Manual
-                    ControlTop = ControlObject_Renamed.Top
-                    ControlHeight = ControlObject_Renamed.Height
+                    ControlTop = ControlObject.Top
+                    ControlHeight = ControlObject.Height
             End Select
 
             ' With Fill inside a cell smaller than its border, the width or height can be zero or
             ' negative. The child is then left at its previous bounds.
             If ControlWidth > 0 And ControlHeight > 0 Then
-                With ControlObject_Renamed
+                With ControlObject
                     .SuspendLayout()
                     ' A docked child is resized by the panel's own layout, which would overwrite
                     ' the SetBounds call below.
-                    If ResetDock And (ControlObject_Renamed.Dock <> System.Windows.Forms.DockStyle.None) Then
-                        ControlObject_Renamed.Dock = System.Windows.Forms.DockStyle.None
+                    If ResetDock And (ControlObject.Dock <> System.Windows.Forms.DockStyle.None) Then
+                        ControlObject.Dock = System.Windows.Forms.DockStyle.None
                     End If
                     .SetBounds(ControlLeft, ControlTop, ControlWidth, ControlHeight)
                     .ResumeLayout()
