@@ -491,7 +491,6 @@ Public Class TorrolinLayoutCell
 
 #Region "Layout & Rendering"
 
-    'UPGRADE_NOTE: Enum AlignVertical was moved outside of class. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="EF4C7021-4002-4F39-A2F6-FA6C85F01AAD"'
     <System.ComponentModel.Description("Specifies how child controls will be aligned vertically.")> Public Property AlignV() As AlignVertical
         Get
             AlignV = m_AlignV
@@ -504,7 +503,6 @@ Public Class TorrolinLayoutCell
         End Set
     End Property
 
-    'UPGRADE_NOTE: Enum AlignHorizontal was moved outside of class. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="EF4C7021-4002-4F39-A2F6-FA6C85F01AAD"'
     <System.ComponentModel.Description("Specifies how child controls will be aligned horizontally.")> Public Property AlignH() As AlignHorizontal
         Get
             AlignH = m_AlignH
