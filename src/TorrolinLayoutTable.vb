@@ -191,8 +191,6 @@ Public Class TorrolinLayoutTable
     Private m_ResizeIncrement As Short
 
     Private Sub Initialize()
-        Dim P As New Padding(8)
-
         m_ResizeCol = -1
         m_ResizeRow = -1
         m_Working = 0
@@ -200,7 +198,7 @@ Public Class TorrolinLayoutTable
         m_RowSpacing = 8
         m_ColumnSpacing = 8
 
-        MyBase.Padding = P
+        MyBase.Padding = New Padding(8)
         MyBase.BackColor = SystemColors.Control
 
         m_MinHeight = 32
