@@ -306,7 +306,7 @@ Partial Public Class KeywordSet
             Dim Matched As Boolean = False 'Assume the worst, hope for the best
             Dim NextItem As PatternItem
             Dim CurrItem As PatternItem
-            Dim NextChars As String
+            Dim Kleene As String
             'Only check if there are items in the list
             If Status <> MatchStatus.Mismatch And Position < Pattern.Count Then
                 'Determine the next item in the list
@@ -318,9 +318,9 @@ Partial Public Class KeywordSet
                     NextItem = New PatternItem 'A "matches nothing" item
                 End If
                 CurrItem = Pattern(Position)
-                NextChars = CurrItem.Kleene
+                Kleene = CurrItem.Kleene
                 'A "feed forward" DFA could make this a bit less cumbersome
-                If NextChars = "*" Then 'Zero or more characters
+                If Kleene = "*" Then 'Zero or more characters
                     If NextItem.Matches(Ch) Then  'If the next item matches the character being looked at
                         Position += 2
                         Matched = True
@@ -329,7 +329,7 @@ Partial Public Class KeywordSet
                             Matched = True
                         End If
                     End If
-                ElseIf NextChars = "?" Then 'Zero or one character optional
+                ElseIf Kleene = "?" Then 'Zero or one character optional
                     If NextItem.Matches(Ch) Then
                         Position += 2
                         Matched = True
