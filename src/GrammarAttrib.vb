@@ -24,15 +24,15 @@ Class GrammarAttribAssignList : Inherits ArrayList
 	''' Matches on Name alone, ignoring Values and Line.
 	''' </summary>
 	Public Function ItemIndex(ByVal Item As GrammarAttribAssign) As Integer
-		Dim List As GrammarAttribAssign
+		Dim Entry As GrammarAttribAssign
 		ItemIndex = -1
 		Dim Index As Integer
 		Index = 0
 		Do While Index < MyBase.Count And ItemIndex = -1
-			List = CType(MyBase.Item(Index), GrammarAttribAssign)
+			Entry = CType(MyBase.Item(Index), GrammarAttribAssign)
 			' Option Compare Text makes this name match case-insensitive, so "Start" finds
 			' "START"; the loop stops at the first match, and -1 means none.
-			If List.Name = Item.Name Then ItemIndex = Index
+			If Entry.Name = Item.Name Then ItemIndex = Index
 			Index += 1
 		Loop
 	End Function
