@@ -218,14 +218,14 @@ Partial Public Class KeywordSet
 
     Private Class CReader
         Private Text As String
-        Private Position As String
+        Private Position As Integer
         Public Sub New(ByVal Text As String)
             Me.Text = Text
             Position = 0
         End Sub
         Public Function NextChar() As String
             If Position < Text.Count Then
-                Return CStr(Text(CInt(Position)))
+                Return CStr(Text(Position))
             Else
                 Return ""
             End If
@@ -234,7 +234,7 @@ Partial Public Class KeywordSet
             ' The last character is returned as is, so a trailing backslash is a literal and the
             ' escape branch never reads past the end.
             If Position = (Text.Count - 1) Then
-                Read = Text(CInt(Position))
+                Read = Text(Position)
                 Position += 1
             Else
                 If Position >= Text.Count Then
@@ -243,8 +243,8 @@ Partial Public Class KeywordSet
                     ' "\n" yields LF followed by CR (two characters, so the item matches either),
                     ' "\t" a tab, "\'" a double quote, and any other escaped character yields
                     ' itself.
-                    If Text(CInt(Position)) = "\" Then
-                        Dim Ch As Char = Text(CInt((Position + 1)))
+                    If Text(Position) = "\" Then
+                        Dim Ch As Char = Text(Position + 1)
                         If Ch = "n"c Then
                             Read = vbLf & vbCr
                         ElseIf Ch = "t"c Then
@@ -252,11 +252,11 @@ Partial Public Class KeywordSet
                         ElseIf Ch = "'"c Then
                             Read = Chr(34)
                         Else
-                            Read = Text(CInt((Position + 1)))
+                            Read = Text(Position + 1)
                         End If
                         Position += 2
                     Else
-                        Read = Text(CInt(Position))
+                        Read = Text(Position)
                         Position += 1
                     End If
                 End If
