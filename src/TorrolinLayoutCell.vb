@@ -546,9 +546,9 @@ Public Class TorrolinLayoutCell
         ' Outside a TorrolinLayoutTable, including before the cell is added to one, this does
         ' nothing and the values are only stored.
         If TypeOf Parent Is TorrolinLayoutTable Then
-            Dim vbpTable As TorrolinLayoutTable
-            vbpTable = CType(Parent, TorrolinLayoutTable)
-            vbpTable.NotifyCellChanged()
+            Dim Table As TorrolinLayoutTable
+            Table = CType(Parent, TorrolinLayoutTable)
+            Table.NotifyCellChanged()
         End If
     End Sub
 
