@@ -208,11 +208,11 @@ Partial Public Class CodeTable
         Left = -m_ColumnOffsetX
         For i = 0 To m_Columns.Count - 1
             With m_Columns(i)
-                ColumnWidth = CInt(.Width)
+                ColumnWidth = .Width
                 ' Widths below MinWidth are raised here, so every drawing and hit-test path sees
                 ' at least MinWidth.
-                If ColumnWidth < CInt(.MinWidth) Then
-                    ColumnWidth = CInt(.MinWidth)
+                If ColumnWidth < .MinWidth Then
+                    ColumnWidth = .MinWidth
                 End If
                 ' This uses SetWidth, not the Width property. The property notifies the owner,
                 ' which calls back into CalcColumnMetrics.
@@ -1735,7 +1735,7 @@ Partial Public Class CodeTable
                 ' RowsDisplayed, the same limit ComputeBoundries applies. For 20 rows with 8
                 ' shown, the top value is 12.
                 .LargeChange = Me.m_RowsDisplayed
-                .Maximum = CInt(Me.m_Rows.Count - 1)
+                .Maximum = Me.m_Rows.Count - 1
                 .Minimum = 0
                 .Enabled = Me.m_Rows.Count > Me.m_RowsDisplayed
                 ' ScrollBar.Value throws outside Minimum..Maximum, so the range is checked before
@@ -1780,7 +1780,7 @@ Partial Public Class CodeTable
     Private Sub hsTable_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles hsTable.ValueChanged
         If Me.m_Working = 0 Then
             Me.m_Working = Me.m_Working + 1
-            Me.m_ColumnOffsetX = CInt(Me.hsTable.Value)
+            Me.m_ColumnOffsetX = Me.hsTable.Value
             ' OffsetRight depends on m_ColumnOffsetX, and GetColumn and GetResizeColumn hit-test
             ' against it. It must be recomputed whenever the scroll position changes.
             CalcColumnMetrics()
@@ -1806,7 +1806,7 @@ Partial Public Class CodeTable
         If m_RowsDisplayed >= m_Rows.Count Then
             Me.m_RowStart = 0
         ElseIf m_RowStart + m_RowsDisplayed > m_Rows.Count Then
-            Me.m_RowStart = CInt(m_Rows.Count - m_RowsDisplayed)
+            Me.m_RowStart = m_Rows.Count - m_RowsDisplayed
         ElseIf m_RowStart < 0 Then
             Me.m_RowStart = 0
         End If
@@ -1815,7 +1815,7 @@ Partial Public Class CodeTable
         If Me.m_ColumnDisplayMax < Me.picTable.ClientRectangle.Width Then
             Me.m_ColumnOffsetX = 0
         ElseIf Me.m_ColumnOffsetX >= Me.m_ColumnDisplayMax - Me.picTable.ClientRectangle.Width Then
-            Me.m_ColumnOffsetX = CInt(Me.m_ColumnDisplayMax - Me.picTable.ClientRectangle.Width)
+            Me.m_ColumnOffsetX = Me.m_ColumnDisplayMax - Me.picTable.ClientRectangle.Width
         ElseIf Me.m_ColumnOffsetX < 0 Then
             Me.m_ColumnOffsetX = 0
         End If
