@@ -200,7 +200,6 @@ Partial Public Class CodeTable
     End Sub
     Private Sub CalcColumnMetrics()
         Dim i As Integer
-        Dim Col As Column
         Dim Left As Integer
         Dim ColumnWidth As Integer
 
@@ -770,7 +769,6 @@ Partial Public Class CodeTable
         Dim IndexLeft As Integer
         Dim IndexRow As Integer
         Dim IndexTop As Integer
-        Dim EndRow As Integer
 
         If g Is Nothing Then
             Return
