@@ -1717,13 +1717,9 @@ Partial Public Class CodeTable
 
 #Region " SCROLL BARS "
     Private Sub RefreshScrollbars()
-        Dim W As HScrollBar
-        Dim V As VScrollBar
-
         ComputeBoundries()
 
-        V = Me.vsTable
-        With V
+        With Me.vsTable
             .SuspendLayout()
             ' A negative count (client shorter than the header) can't serve as LargeChange, so the
             ' bar is disabled instead.
@@ -1747,8 +1743,7 @@ Partial Public Class CodeTable
             .ResumeLayout()
         End With
 
-        W = Me.hsTable
-        With W
+        With Me.hsTable
             .SuspendLayout()
             ' This is the same page arithmetic as the vertical bar, in pixels. Maximum -
             ' LargeChange + 1 = total width - client width, matching the clamp in
@@ -1757,7 +1752,7 @@ Partial Public Class CodeTable
             .Minimum = 0
             .Maximum = m_ColumnDisplayMax - 1
             .Enabled = Me.m_ColumnDisplayMax > Me.picTable.ClientRectangle.Width
-            If Me.m_ColumnOffsetX <= W.Maximum And Me.m_ColumnOffsetX >= 0 Then
+            If Me.m_ColumnOffsetX <= .Maximum And Me.m_ColumnOffsetX >= 0 Then
                 .Value = m_ColumnOffsetX
             End If
             .ResumeLayout()
