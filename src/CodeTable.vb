@@ -629,7 +629,7 @@ Partial Public Class CodeTable
             Case DirectionConfig.RightToLeft
 
                 ''right to left
-                Dim dm As Int32
+                Dim CharIndex As Int32
 
                 i = Matches.Count - 1
                 RectLeft = Config.Rect.Right
@@ -643,9 +643,9 @@ Partial Public Class CodeTable
                     End If
                     ' Right to left draws character by character from the end of the last match,
                     ' so the tail of the text stays visible and the head is cut.
-                    dm = CurrentMatch.Text.Count - 1
-                    While dm >= 0 And RectLeft >= Config.Rect.Left
-                        ComputedSize = g.MeasureString(CurrentMatch.Text(dm), DrawFont, CodeTable.MEASURE_MAX, Me.m_TextFormat)
+                    CharIndex = CurrentMatch.Text.Count - 1
+                    While CharIndex >= 0 And RectLeft >= Config.Rect.Left
+                        ComputedSize = g.MeasureString(CurrentMatch.Text(CharIndex), DrawFont, CodeTable.MEASURE_MAX, Me.m_TextFormat)
                         CurrentWidth = ComputedSize.Width
 
                         RectLeft = RectLeft - CurrentWidth
@@ -654,9 +654,9 @@ Partial Public Class CodeTable
                         ' starts at 104); the ninth would start at 92.
                         If RectLeft >= Config.Rect.Left Then
                             g.FillRectangle(CurrentStyle.BackBrush, RectLeft, Config.Rect.Top, CurrentWidth - 1, Config.Rect.Height)
-                            g.DrawString(CurrentMatch.Text(dm), DrawFont, CurrentStyle.ForeBrush, RectLeft, Config.Rect.Top, Me.m_TextFormat)
+                            g.DrawString(CurrentMatch.Text(CharIndex), DrawFont, CurrentStyle.ForeBrush, RectLeft, Config.Rect.Top, Me.m_TextFormat)
                         End If
-                        dm = dm - 1
+                        CharIndex = CharIndex - 1
                     End While
 
                     i = i - 1
