@@ -70,18 +70,18 @@ Friend Class TableSpanSizeList
 
     Friend Sub CalculateSizes(ByRef TotalLength As Integer, ByRef InitialStart As Integer, ByVal Spacing As Integer)
         Dim LineLoc As Integer
-        Dim ResizableGridCount As Integer
+        Dim AutoSizeSpace As Integer
         Dim i As Short
-        Dim JustifyIndex As Integer
+        Dim NextResizableIndex As Integer
 
         'First link the resizable items
-        JustifyIndex = -1
+        NextResizableIndex = -1
         ' Walking backwards links each resizable item to the next resizable item after it. The
         ' last resizable item, and every non-resizable one, gets -1.
         For i = CShort(m_Count - 1) To 0 Step -1
             If (m_List(i).Resizable) Then
-                m_List(i).SecondResizeIndex = CShort(JustifyIndex)
-                JustifyIndex = i
+                m_List(i).SecondResizeIndex = CShort(NextResizableIndex)
+                NextResizableIndex = i
             Else
                 m_List(i).SecondResizeIndex = -1
             End If
@@ -111,7 +111,7 @@ Friend Class TableSpanSizeList
         Next
 
         'Calculate percentage of the total length ... convert into cell "speak"
-        ResizableGridCount = LineLoc
+        AutoSizeSpace = LineLoc
 
         For i = 0 To CShort(m_Count - 1)
             With m_List(i)
@@ -132,7 +132,7 @@ Friend Class TableSpanSizeList
         Next
 
         'Now lets look at the auto-size items
-        ResizableGridCount = LineLoc
+        AutoSizeSpace = LineLoc
         Dim AutoSizeCount As Short = 0
 
         For i = 0 To CShort(m_Count - 1)
@@ -141,7 +141,7 @@ Friend Class TableSpanSizeList
                     'the auto-size is just the remaining percentage
                     AutoSizeCount = CShort(AutoSizeCount + 1)
 
-                    ResizableGridCount = ResizableGridCount - .Offset
+                    AutoSizeSpace = AutoSizeSpace - .Offset
                 End If
             End With
         Next
@@ -151,7 +151,7 @@ Friend Class TableSpanSizeList
                 If (.MeasureBy = MeasureScale.AutoSize) Then
                     ' Auto items split the remainder equally after all their offsets are removed.
                     ' For example, 300 left with offsets 4 and 6 gives 145+4 and 145+6.
-                    .CalcSize = CInt(ResizableGridCount / AutoSizeCount + .Offset)
+                    .CalcSize = CInt(AutoSizeSpace / AutoSizeCount + .Offset)
 
                     If (.CalcSize < .MinSize) Then
                         .CalcSize = .MinSize
