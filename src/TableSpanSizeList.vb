@@ -230,24 +230,24 @@ Friend Class TableSpanSizeList
         Return (m_List(Index).Size + Change >= m_List(Index).MinSize)
     End Function
     Friend Function ResizeGridItem(ByVal Index As Short, ByVal MaxChange As Integer) As Boolean
-        Dim SpanResult As Integer
-        Dim CanResize As TableSpanSize
-        Dim MySize As TableSpanSize
+        Dim Shrunk As Integer
+        Dim StartCell As TableSpanSize
+        Dim EndCell As TableSpanSize
 
-        CanResize = m_List(Index)
+        StartCell = m_List(Index)
 
-        If (CanResize.SecondResizeIndex <> -1) Then
-            MySize = m_List(CanResize.SecondResizeIndex)
+        If (StartCell.SecondResizeIndex <> -1) Then
+            EndCell = m_List(StartCell.SecondResizeIndex)
 
             ' Both items change by the amount ShrinkBy returns, so the pair's total stays put.
             If (MaxChange > 0) Then
                 'lets try growing the start cell
-                SpanResult = MySize.ShrinkBy(System.Math.Abs(MaxChange))
-                CanResize.GrowBy(SpanResult)
+                Shrunk = EndCell.ShrinkBy(System.Math.Abs(MaxChange))
+                StartCell.GrowBy(Shrunk)
             Else
                 'lets try growing the end cell
-                SpanResult = CanResize.ShrinkBy(System.Math.Abs(MaxChange))
-                MySize.GrowBy(SpanResult)
+                Shrunk = StartCell.ShrinkBy(System.Math.Abs(MaxChange))
+                EndCell.GrowBy(Shrunk)
             End If
 
             Return True
