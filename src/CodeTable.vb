@@ -200,7 +200,6 @@ Partial Public Class CodeTable
     End Sub
     Private Sub CalcColumnMetrics()
         Dim i As Integer
-        Dim Col As Column
         Dim Left As Integer
         Dim ColumnWidth As Integer
 
@@ -208,11 +207,11 @@ Partial Public Class CodeTable
         Left = -m_ColumnOffsetX
         For i = 0 To m_Columns.Count - 1
             With m_Columns(i)
-                ColumnWidth = CInt(.Width)
+                ColumnWidth = .Width
                 ' Widths below MinWidth are raised here, so every drawing and hit-test path sees
                 ' at least MinWidth.
-                If ColumnWidth < CInt(.MinWidth) Then
-                    ColumnWidth = CInt(.MinWidth)
+                If ColumnWidth < .MinWidth Then
+                    ColumnWidth = .MinWidth
                 End If
                 ' This uses SetWidth, not the Width property. The property notifies the owner,
                 ' which calls back into CalcColumnMetrics.
@@ -630,7 +629,7 @@ Partial Public Class CodeTable
             Case DirectionConfig.RightToLeft
 
                 ''right to left
-                Dim dm As Int32
+                Dim CharIndex As Int32
 
                 i = Matches.Count - 1
                 RectLeft = Config.Rect.Right
@@ -644,9 +643,9 @@ Partial Public Class CodeTable
                     End If
                     ' Right to left draws character by character from the end of the last match,
                     ' so the tail of the text stays visible and the head is cut.
-                    dm = CurrentMatch.Text.Count - 1
-                    While dm >= 0 And RectLeft >= Config.Rect.Left
-                        ComputedSize = g.MeasureString(CurrentMatch.Text(dm), DrawFont, CodeTable.MEASURE_MAX, Me.m_TextFormat)
+                    CharIndex = CurrentMatch.Text.Count - 1
+                    While CharIndex >= 0 And RectLeft >= Config.Rect.Left
+                        ComputedSize = g.MeasureString(CurrentMatch.Text(CharIndex), DrawFont, CodeTable.MEASURE_MAX, Me.m_TextFormat)
                         CurrentWidth = ComputedSize.Width
 
                         RectLeft = RectLeft - CurrentWidth
@@ -655,9 +654,9 @@ Partial Public Class CodeTable
                         ' starts at 104); the ninth would start at 92.
                         If RectLeft >= Config.Rect.Left Then
                             g.FillRectangle(CurrentStyle.BackBrush, RectLeft, Config.Rect.Top, CurrentWidth - 1, Config.Rect.Height)
-                            g.DrawString(CurrentMatch.Text(dm), DrawFont, CurrentStyle.ForeBrush, RectLeft, Config.Rect.Top, Me.m_TextFormat)
+                            g.DrawString(CurrentMatch.Text(CharIndex), DrawFont, CurrentStyle.ForeBrush, RectLeft, Config.Rect.Top, Me.m_TextFormat)
                         End If
-                        dm = dm - 1
+                        CharIndex = CharIndex - 1
                     End While
 
                     i = i - 1
@@ -770,7 +769,6 @@ Partial Public Class CodeTable
         Dim IndexLeft As Integer
         Dim IndexRow As Integer
         Dim IndexTop As Integer
-        Dim EndRow As Integer
 
         If g Is Nothing Then
             Return
@@ -1719,13 +1717,9 @@ Partial Public Class CodeTable
 
 #Region " SCROLL BARS "
     Private Sub RefreshScrollbars()
-        Dim W As HScrollBar
-        Dim V As VScrollBar
-
         ComputeBoundries()
 
-        V = Me.vsTable
-        With V
+        With Me.vsTable
             .SuspendLayout()
             ' A negative count (client shorter than the header) can't serve as LargeChange, so the
             ' bar is disabled instead.
@@ -1735,7 +1729,7 @@ Partial Public Class CodeTable
                 ' RowsDisplayed, the same limit ComputeBoundries applies. For 20 rows with 8
                 ' shown, the top value is 12.
                 .LargeChange = Me.m_RowsDisplayed
-                .Maximum = CInt(Me.m_Rows.Count - 1)
+                .Maximum = Me.m_Rows.Count - 1
                 .Minimum = 0
                 .Enabled = Me.m_Rows.Count > Me.m_RowsDisplayed
                 ' ScrollBar.Value throws outside Minimum..Maximum, so the range is checked before
@@ -1749,8 +1743,7 @@ Partial Public Class CodeTable
             .ResumeLayout()
         End With
 
-        W = Me.hsTable
-        With W
+        With Me.hsTable
             .SuspendLayout()
             ' This is the same page arithmetic as the vertical bar, in pixels. Maximum -
             ' LargeChange + 1 = total width - client width, matching the clamp in
@@ -1759,7 +1752,7 @@ Partial Public Class CodeTable
             .Minimum = 0
             .Maximum = m_ColumnDisplayMax - 1
             .Enabled = Me.m_ColumnDisplayMax > Me.picTable.ClientRectangle.Width
-            If Me.m_ColumnOffsetX <= W.Maximum And Me.m_ColumnOffsetX >= 0 Then
+            If Me.m_ColumnOffsetX <= .Maximum And Me.m_ColumnOffsetX >= 0 Then
                 .Value = m_ColumnOffsetX
             End If
             .ResumeLayout()
@@ -1780,7 +1773,7 @@ Partial Public Class CodeTable
     Private Sub hsTable_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles hsTable.ValueChanged
         If Me.m_Working = 0 Then
             Me.m_Working = Me.m_Working + 1
-            Me.m_ColumnOffsetX = CInt(Me.hsTable.Value)
+            Me.m_ColumnOffsetX = Me.hsTable.Value
             ' OffsetRight depends on m_ColumnOffsetX, and GetColumn and GetResizeColumn hit-test
             ' against it. It must be recomputed whenever the scroll position changes.
             CalcColumnMetrics()
@@ -1806,7 +1799,7 @@ Partial Public Class CodeTable
         If m_RowsDisplayed >= m_Rows.Count Then
             Me.m_RowStart = 0
         ElseIf m_RowStart + m_RowsDisplayed > m_Rows.Count Then
-            Me.m_RowStart = CInt(m_Rows.Count - m_RowsDisplayed)
+            Me.m_RowStart = m_Rows.Count - m_RowsDisplayed
         ElseIf m_RowStart < 0 Then
             Me.m_RowStart = 0
         End If
@@ -1815,7 +1808,7 @@ Partial Public Class CodeTable
         If Me.m_ColumnDisplayMax < Me.picTable.ClientRectangle.Width Then
             Me.m_ColumnOffsetX = 0
         ElseIf Me.m_ColumnOffsetX >= Me.m_ColumnDisplayMax - Me.picTable.ClientRectangle.Width Then
-            Me.m_ColumnOffsetX = CInt(Me.m_ColumnDisplayMax - Me.picTable.ClientRectangle.Width)
+            Me.m_ColumnOffsetX = Me.m_ColumnDisplayMax - Me.picTable.ClientRectangle.Width
         ElseIf Me.m_ColumnOffsetX < 0 Then
             Me.m_ColumnOffsetX = 0
         End If

@@ -70,18 +70,18 @@ Friend Class TableSpanSizeList
 
     Friend Sub CalculateSizes(ByRef TotalLength As Integer, ByRef InitialStart As Integer, ByVal Spacing As Integer)
         Dim LineLoc As Integer
-        Dim ResizableGridCount As Integer
+        Dim AutoSizeSpace As Integer
         Dim i As Short
-        Dim JustifyIndex As Integer
+        Dim NextResizableIndex As Integer
 
         'First link the resizable items
-        JustifyIndex = -1
+        NextResizableIndex = -1
         ' Walking backwards links each resizable item to the next resizable item after it. The
         ' last resizable item, and every non-resizable one, gets -1.
         For i = CShort(m_Count - 1) To 0 Step -1
             If (m_List(i).Resizable) Then
-                m_List(i).SecondResizeIndex = CShort(JustifyIndex)
-                JustifyIndex = i
+                m_List(i).SecondResizeIndex = CShort(NextResizableIndex)
+                NextResizableIndex = i
             Else
                 m_List(i).SecondResizeIndex = -1
             End If
@@ -111,7 +111,7 @@ Friend Class TableSpanSizeList
         Next
 
         'Calculate percentage of the total length ... convert into cell "speak"
-        ResizableGridCount = LineLoc
+        AutoSizeSpace = LineLoc
 
         For i = 0 To CShort(m_Count - 1)
             With m_List(i)
@@ -132,7 +132,7 @@ Friend Class TableSpanSizeList
         Next
 
         'Now lets look at the auto-size items
-        ResizableGridCount = LineLoc
+        AutoSizeSpace = LineLoc
         Dim AutoSizeCount As Short = 0
 
         For i = 0 To CShort(m_Count - 1)
@@ -141,7 +141,7 @@ Friend Class TableSpanSizeList
                     'the auto-size is just the remaining percentage
                     AutoSizeCount = CShort(AutoSizeCount + 1)
 
-                    ResizableGridCount = ResizableGridCount - .Offset
+                    AutoSizeSpace = AutoSizeSpace - .Offset
                 End If
             End With
         Next
@@ -151,7 +151,7 @@ Friend Class TableSpanSizeList
                 If (.MeasureBy = MeasureScale.AutoSize) Then
                     ' Auto items split the remainder equally after all their offsets are removed.
                     ' For example, 300 left with offsets 4 and 6 gives 145+4 and 145+6.
-                    .CalcSize = CInt(ResizableGridCount / AutoSizeCount + .Offset)
+                    .CalcSize = CInt(AutoSizeSpace / AutoSizeCount + .Offset)
 
                     If (.CalcSize < .MinSize) Then
                         .CalcSize = .MinSize
@@ -230,24 +230,24 @@ Friend Class TableSpanSizeList
         Return (m_List(Index).Size + Change >= m_List(Index).MinSize)
     End Function
     Friend Function ResizeGridItem(ByVal Index As Short, ByVal MaxChange As Integer) As Boolean
-        Dim SpanResult As Integer
-        Dim CanResize As TableSpanSize
-        Dim MySize As TableSpanSize
+        Dim Shrunk As Integer
+        Dim StartCell As TableSpanSize
+        Dim EndCell As TableSpanSize
 
-        CanResize = m_List(Index)
+        StartCell = m_List(Index)
 
-        If (CanResize.SecondResizeIndex <> -1) Then
-            MySize = m_List(CanResize.SecondResizeIndex)
+        If (StartCell.SecondResizeIndex <> -1) Then
+            EndCell = m_List(StartCell.SecondResizeIndex)
 
             ' Both items change by the amount ShrinkBy returns, so the pair's total stays put.
             If (MaxChange > 0) Then
                 'lets try growing the start cell
-                SpanResult = MySize.ShrinkBy(System.Math.Abs(MaxChange))
-                CanResize.GrowBy(SpanResult)
+                Shrunk = EndCell.ShrinkBy(System.Math.Abs(MaxChange))
+                StartCell.GrowBy(Shrunk)
             Else
                 'lets try growing the end cell
-                SpanResult = CanResize.ShrinkBy(System.Math.Abs(MaxChange))
-                MySize.GrowBy(SpanResult)
+                Shrunk = StartCell.ShrinkBy(System.Math.Abs(MaxChange))
+                EndCell.GrowBy(Shrunk)
             End If
 
             Return True
