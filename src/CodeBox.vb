@@ -3222,8 +3222,7 @@ Partial Public Class CodeBox
         HighlightRange(StartLine, StartColumn, j, i)
     End Sub
     Public Function CursorPosition() As TextPosition
-        Dim obj As New TextPosition(m_Cursor)
-        Return obj
+        Return New TextPosition(m_Cursor)
     End Function
     Public Sub ClearHighlight()
         m_Highlight.Clear()
