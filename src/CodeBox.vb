@@ -1576,16 +1576,16 @@ Partial Public Class CodeBox
         If IsValidPos(Pos) Then
             DoInsert = New EditAction(EditType.Insert)
 
-            Dim EndLine As Integer, astr() As String, astr2 As String
+            Dim EndLine As Integer, Pieces() As String, Tail As String
             Dim i As Integer
 
             ' Pieces are split on CR only, and CleanLine strips LF. CRLF and lone CR both break
             ' lines, while a lone LF is simply removed.
-            astr = SplitLinesClean(Text)
-            If astr.Length = 1 Then
-                m_Lines(Pos.Line) = m_Lines(Pos.Line).Insert(Pos.Column, astr(0))
+            Pieces = SplitLinesClean(Text)
+            If Pieces.Length = 1 Then
+                m_Lines(Pos.Line) = m_Lines(Pos.Line).Insert(Pos.Column, Pieces(0))
                 With DoInsert
-                    .NewRange = New TextRange(Pos, New TextPosition(Pos.Line, Pos.Column + astr(0).Length))
+                    .NewRange = New TextRange(Pos, New TextPosition(Pos.Line, Pos.Column + Pieces(0).Length))
                     .NewText = GetTextFromRange(.NewRange)
                     .OldRange = New TextRange(Pos, Pos)
                 End With
@@ -1593,21 +1593,21 @@ Partial Public Class CodeBox
                 ' This branch handles multi-line insertion. The text after the insertion point is
                 ' saved, the first piece is joined to the head, the middle pieces become new
                 ' lines, and the saved tail is appended to the last new line.
-                astr2 = m_Lines(Pos.Line).Substring(Pos.Column)
-                m_Lines(Pos.Line) = m_Lines(Pos.Line).Substring(0, Pos.Column) & astr(0)
-                For i = 1 To astr.Length - 1
-                    m_Lines.Insert(Pos.Line + i, astr(i))
+                Tail = m_Lines(Pos.Line).Substring(Pos.Column)
+                m_Lines(Pos.Line) = m_Lines(Pos.Line).Substring(0, Pos.Column) & Pieces(0)
+                For i = 1 To Pieces.Length - 1
+                    m_Lines.Insert(Pos.Line + i, Pieces(i))
                 Next
-                EndLine = Pos.Line + astr.Length - 1
+                EndLine = Pos.Line + Pieces.Length - 1
                 With m_Lines
-                    .Text(EndLine) &= astr2
+                    .Text(EndLine) &= Tail
                 End With
 
                 With DoInsert
                     ' The end column is the length of the last piece, because the saved tail
                     ' follows it. For example, inserting "X" vbCrLf "Y" into "abcd" at column 2
                     ' gives "abX" / "Ycd" and NewRange (0,2)-(1,1).
-                    .NewRange = New TextRange(Pos, New TextPosition(EndLine, astr(astr.Length - 1).Length))
+                    .NewRange = New TextRange(Pos, New TextPosition(EndLine, Pieces(Pieces.Length - 1).Length))
                     .NewText = GetTextFromRange(.NewRange)
                     .OldRange = New TextRange(Pos, Pos)
                 End With
