@@ -1720,51 +1720,51 @@ Partial Public Class CodeBox
 
     Private Sub EditDelete()
         If m_Selection.IsValid Then
-            Dim Sel As EditAction = DoDelete(m_Selection)
-            If Not Sel.Type = EditType.None Then
-                AddUndo(Sel)
-                m_Cursor = Sel.NewPosition
+            Dim Edit As EditAction = DoDelete(m_Selection)
+            If Not Edit.Type = EditType.None Then
+                AddUndo(Edit)
+                m_Cursor = Edit.NewPosition
             End If
             m_Selection.Clear()
         Else
             ' With no selection, one character after the cursor is deleted. At the end of a line
             ' the range wraps to the next line, so Delete joins the lines. At the end of the last
             ' line the range is empty.
-            Dim Sel As EditAction = DoDelete(New TextRange(m_Cursor, OffsetPosition(m_Cursor, 0, 1)))
-            If Not Sel.Type = EditType.None Then
-                AddUndo(Sel)
-                m_Cursor = Sel.NewPosition
+            Dim Edit As EditAction = DoDelete(New TextRange(m_Cursor, OffsetPosition(m_Cursor, 0, 1)))
+            If Not Edit.Type = EditType.None Then
+                AddUndo(Edit)
+                m_Cursor = Edit.NewPosition
             End If
         End If
     End Sub
     Private Sub EditIndent()
-        Dim Sel As EditAction
+        Dim Edit As EditAction
 
         If m_Selection.IsValid Then
-            Sel = DoIndent(m_Selection.FirstPos.Line, m_Selection.LastPos.Line)
+            Edit = DoIndent(m_Selection.FirstPos.Line, m_Selection.LastPos.Line)
         Else
-            Sel = DoIndent(m_Cursor.Line, m_Cursor.Line)
+            Edit = DoIndent(m_Cursor.Line, m_Cursor.Line)
         End If
 
-        If Not Sel.Type = EditType.None Then
-            AddUndo(Sel)
-            m_Cursor = Sel.NewPosition
-            m_Selection = New TextRange(Sel.NewRange)
+        If Not Edit.Type = EditType.None Then
+            AddUndo(Edit)
+            m_Cursor = Edit.NewPosition
+            m_Selection = New TextRange(Edit.NewRange)
         End If
     End Sub
     Private Sub EditUnindent()
-        Dim Sel As EditAction
+        Dim Edit As EditAction
 
         If m_Selection.IsValid Then
-            Sel = DoUnindent(m_Selection.FirstPos.Line, m_Selection.LastPos.Line)
+            Edit = DoUnindent(m_Selection.FirstPos.Line, m_Selection.LastPos.Line)
         Else
-            Sel = DoUnindent(m_Cursor.Line, m_Cursor.Line)
+            Edit = DoUnindent(m_Cursor.Line, m_Cursor.Line)
         End If
 
-        If Not Sel.Type = EditType.None Then
-            AddUndo(Sel)
-            m_Cursor = Sel.NewPosition
-            m_Selection = New TextRange(Sel.NewRange)
+        If Not Edit.Type = EditType.None Then
+            AddUndo(Edit)
+            m_Cursor = Edit.NewPosition
+            m_Selection = New TextRange(Edit.NewRange)
         End If
     End Sub
     ''' <summary>
@@ -1783,12 +1783,12 @@ Partial Public Class CodeBox
     Private Function EditInsertPos(ByRef Text As String, ByVal Pos As TextPosition) As TextPosition
         'Inserts a string of text into the document at a given position. 
         'AddUndo is called, new cursor position is returned
-        Dim Sel As New EditAction
+        Dim Edit As New EditAction
 
-        Sel = DoInsert(Text, Pos)
-        If Not Sel.Type = EditType.None Then
-            AddUndo(Sel)
-            Return New TextPosition(Sel.NewPosition)
+        Edit = DoInsert(Text, Pos)
+        If Not Edit.Type = EditType.None Then
+            AddUndo(Edit)
+            Return New TextPosition(Edit.NewPosition)
         Else
             Return Pos
         End If
@@ -1826,18 +1826,18 @@ Partial Public Class CodeBox
 
     End Function
     Private Sub EditTyped(ByVal Ch As Char)
-        Dim Sel As EditAction
+        Dim Edit As EditAction
         If IsValidRange(m_Selection) Then
             EditInsert(Ch)
         Else
-            Sel = DoInsert(Ch, m_Cursor)
-            If Not Sel.Type = EditType.None Then
+            Edit = DoInsert(Ch, m_Cursor)
+            If Not Edit.Type = EditType.None Then
                 ' The edit is relabelled from Insert so that consecutive keystrokes merge into one
                 ' undo step. Typing over a selection goes through EditInsert instead and does not
                 ' merge.
-                Sel.Type = EditType.Typed
-                AddUndo(Sel)
-                m_Cursor = Sel.NewPosition
+                Edit.Type = EditType.Typed
+                AddUndo(Edit)
+                m_Cursor = Edit.NewPosition
             End If
         End If
     End Sub
@@ -2176,10 +2176,10 @@ Partial Public Class CodeBox
     Private Sub EditBackspace()
         'Deletes text before the cursor
         If IsValidRange(m_Selection) Then
-            Dim Sel As EditAction = DoDelete(m_Selection)
-            If Not Sel.Type = EditType.None Then
-                AddUndo(Sel)
-                m_Cursor = Sel.NewPosition
+            Dim Edit As EditAction = DoDelete(m_Selection)
+            If Not Edit.Type = EditType.None Then
+                AddUndo(Edit)
+                m_Cursor = Edit.NewPosition
                 m_Selection.Clear()
             End If
         Else
@@ -2399,13 +2399,13 @@ Partial Public Class CodeBox
     ''' </summary>
     Private Sub EditUndo()
 
-        Dim Sel As EditAction
+        Dim Edit As EditAction
         If m_UndoList.Count >= 1 Then
-            Sel = m_UndoList.Pop
-            DoDelete(Sel.NewRange)
-            DoInsert(Sel.OldText, Sel.OldRange.FirstPos)
-            m_Cursor = Sel.OldPosition
-            m_RedoList.Add(Sel)
+            Edit = m_UndoList.Pop
+            DoDelete(Edit.NewRange)
+            DoInsert(Edit.OldText, Edit.OldRange.FirstPos)
+            m_Cursor = Edit.OldPosition
+            m_RedoList.Add(Edit)
         End If
 
     End Sub
@@ -2415,13 +2415,13 @@ Partial Public Class CodeBox
     ''' </summary>
     Private Sub EditRedo()
 
-        Dim Sel As EditAction
+        Dim Edit As EditAction
         If m_RedoList.Count >= 1 Then
-            Sel = m_RedoList.Pop
-            DoDelete(Sel.OldRange)
-            DoInsert(Sel.NewText, Sel.NewRange.FirstPos)
-            m_Cursor = Sel.NewPosition
-            m_UndoList.Add(Sel)
+            Edit = m_RedoList.Pop
+            DoDelete(Edit.OldRange)
+            DoInsert(Edit.NewText, Edit.NewRange.FirstPos)
+            m_Cursor = Edit.NewPosition
+            m_UndoList.Add(Edit)
         End If
 
     End Sub
