@@ -1783,12 +1783,12 @@ Partial Public Class CodeBox
     Private Function EditInsertPos(ByRef Text As String, ByVal Pos As TextPosition) As TextPosition
         'Inserts a string of text into the document at a given position. 
         'AddUndo is called, new cursor position is returned
-        Dim Edit As New EditAction
+        Dim Edit As EditAction
 
         Edit = DoInsert(Text, Pos)
         If Not Edit.Type = EditType.None Then
             AddUndo(Edit)
-            Return New TextPosition(Edit.NewPosition)
+            Return Edit.NewPosition
         Else
             Return Pos
         End If
