@@ -1019,19 +1019,19 @@ Partial Public Class CodeBox
     ''' clicking past the end selects the line end.
     ''' </summary>
     Private Function PixelToPosition(ByVal PixelX As Integer, ByVal PixelY As Integer) As TextPosition
-        Dim k As TextPosition
+        Dim Pos As TextPosition
 
-        k.Column = m_ColumnStart + Int(PixelX / m_CharWidth)
-        k.Line = m_LineStart + Int(PixelY / m_CharHeight)
+        Pos.Column = m_ColumnStart + Int(PixelX / m_CharWidth)
+        Pos.Line = m_LineStart + Int(PixelY / m_CharHeight)
 
-        If k.Line > (m_Lines.Count - 1) Then
-            k.Line = (m_Lines.Count - 1)
+        If Pos.Line > (m_Lines.Count - 1) Then
+            Pos.Line = (m_Lines.Count - 1)
         End If
-        If k.Column > m_Lines(k.Line).Length Then
-            k.Column = m_Lines(k.Line).Length
+        If Pos.Column > m_Lines(Pos.Line).Length Then
+            Pos.Column = m_Lines(Pos.Line).Length
         End If
 
-        Return k
+        Return Pos
     End Function
     ''' <summary>
     ''' This returns -1 below the last line, so bookmark clicks there are ignored.
