@@ -1929,13 +1929,13 @@ Partial Public Class CodeBox
         MyBase.OnKeyPress(e)
     End Sub
     Protected Overloads Overrides Sub OnKeyDown(ByVal e As System.Windows.Forms.KeyEventArgs)
-        Dim Behavior As Boolean = HandleKeyDown(e.Control, e.Shift, e.KeyCode)
+        Dim Handled As Boolean = HandleKeyDown(e.Control, e.Shift, e.KeyCode)
         ' The host sees every Ctrl combination except the Ctrl key alone, whether or not
         ' HandleKeyDown handled it.
         If (e.Control And Not e.KeyCode = Windows.Forms.Keys.ControlKey) Then
             RaiseEvent ControlKeyPress(Me, e.KeyCode)
         End If
-        If Not Behavior Then
+        If Not Handled Then
             MyBase.OnKeyDown(e)
         End If
     End Sub
