@@ -2735,7 +2735,7 @@ Partial Public Class CodeBox
             For i = 0 To Value.Length - 1
                 Ch = Value.Chars(i)
                 Select Case Ch
-                    Case Chr(9)
+                    Case ControlChars.Tab
                         Pad = NextTabPadding(Col)
                         s &= Space(Pad)
                         Col += Pad
@@ -3262,7 +3262,7 @@ Partial Public Class CodeBox
         For i = 0 To Text.Length - 1
             Ch = Text.Chars(i)
             Select Case Ch
-                Case Chr(9)
+                Case ControlChars.Tab
                     Len = NextTabPadding(Column)
                     Column += Len
                     s.Append(Space(Len))
