@@ -1219,13 +1219,13 @@ Partial Public Class CodeBox
         End If
     End Sub
     ''' <summary>
-    ''' Icons are centred in the strip horizontally at i and vertically at y within each row, and
+    ''' Icons are centred in the strip horizontally at x and vertically at y within each row, and
     ''' their half-size is a quarter of the row height. For example, a row height of 16 gives 9
     ''' one-pixel rows from y-4 to y+4.
     ''' </summary>
     Private Sub DrawBookmarks(ByVal g As Graphics)
         If Not m_BookmarkFormat = BookmarkFormatting.None Then
-            Dim xi As Integer, i As Integer, Offset As Integer
+            Dim HalfSize As Integer, x As Integer, Offset As Integer
             Dim y As Integer, yoff As Integer, w As Integer
             Dim points(4) As Point
             Dim Pen As Pen
@@ -1238,8 +1238,8 @@ Partial Public Class CodeBox
             End With
 
             Offset = m_CharHeight
-            i = CInt((picBookmarks.Width / 2) - 1)
-            xi = CInt(m_CharHeight / 4)
+            x = CInt((picBookmarks.Width / 2) - 1)
+            HalfSize = CInt(m_CharHeight / 4)
             y = CInt(m_CharHeight / 2)
             Line = m_LineStart
 
@@ -1248,20 +1248,20 @@ Partial Public Class CodeBox
                 If Not m_Lines.Item(Line).Bookmark = 0 Then
                     Select Case m_BookmarkFormat
                         Case BookmarkFormatting.Wedge
-                            For yoff = -1 * xi To xi
+                            For yoff = -1 * HalfSize To HalfSize
                                 ' The right edge moves in by |yoff|, drawing a right-pointing
                                 ' triangle.
-                                g.DrawLine(Pen, i - xi, y + yoff, i + xi - Math.Abs(yoff), y + yoff)
+                                g.DrawLine(Pen, x - HalfSize, y + yoff, x + HalfSize - Math.Abs(yoff), y + yoff)
                             Next
 
                         Case BookmarkFormatting.Diamond
-                            For yoff = -1 * xi To xi
+                            For yoff = -1 * HalfSize To HalfSize
                                 ' Both edges move in by |yoff|, drawing a diamond.
-                                g.DrawLine(Pen, i - xi + Math.Abs(yoff), y + yoff, i + xi - Math.Abs(yoff) + 1, y + yoff)
+                                g.DrawLine(Pen, x - HalfSize + Math.Abs(yoff), y + yoff, x + HalfSize - Math.Abs(yoff) + 1, y + yoff)
                             Next
                         Case BookmarkFormatting.Square
-                            For yoff = -1 * xi To xi
-                                g.DrawLine(Pen, i - xi, y + yoff, i + xi, y + yoff)
+                            For yoff = -1 * HalfSize To HalfSize
+                                g.DrawLine(Pen, x - HalfSize, y + yoff, x + HalfSize, y + yoff)
                             Next
                     End Select
                 End If
