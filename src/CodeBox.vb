@@ -1414,7 +1414,7 @@ Partial Public Class CodeBox
     ''' </summary>
     Private Sub AlignControls()
         'Aligns all controls based on properties
-        Dim i As Integer = 0
+        Dim x As Integer = 0
 
         picLineNumbers.SuspendLayout()
         picText.SuspendLayout()
@@ -1439,7 +1439,7 @@ Partial Public Class CodeBox
                 .Visible = True
             End With
 
-            i = picLineNumbers.Right
+            x = picLineNumbers.Right
         Else
             picLineNumbers.Visible = False
 
@@ -1447,11 +1447,11 @@ Partial Public Class CodeBox
         If Not m_BookmarkFormat = BookmarkFormatting.None Then
             With picBookmarks
                 .Top = 0
-                .Left = i
+                .Left = x
                 .Height = (DisplayRectangle.Height - 18)
                 .Width = m_CharHeight + 4 + 1
                 .Visible = True
-                i = .Right
+                x = .Right
             End With
 
         Else
@@ -1460,9 +1460,9 @@ Partial Public Class CodeBox
 
         With picText
             .Top = 0
-            .Left = i
+            .Left = x
             .Height = (DisplayRectangle.Height - 18)
-            .Width = (DisplayRectangle.Right - i) - 18
+            .Width = (DisplayRectangle.Right - x) - 18
         End With
 
         With hsText
