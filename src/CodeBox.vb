@@ -3205,21 +3205,21 @@ Partial Public Class CodeBox
     ''' line, a length of 4 ends at (1,0).
     ''' </summary>
     Public Sub HighlightText(ByVal StartLine As Integer, ByVal StartColumn As Integer, ByVal Length As Integer, Optional ByVal CharsPerNewline As Short = 2)
-        Dim n As Integer = Length
-        Dim i As Integer
-        Dim j As Integer = StartLine
-        i = StartColumn
-        Do While n >= 1
-            If i >= m_Lines(j).Length Then
-                i = 0
-                j += 1
-                n -= CharsPerNewline
+        Dim Remaining As Integer = Length
+        Dim Column As Integer
+        Dim Line As Integer = StartLine
+        Column = StartColumn
+        Do While Remaining >= 1
+            If Column >= m_Lines(Line).Length Then
+                Column = 0
+                Line += 1
+                Remaining -= CharsPerNewline
             Else
-                i += 1
-                n -= 1
+                Column += 1
+                Remaining -= 1
             End If
         Loop
-        HighlightRange(StartLine, StartColumn, j, i)
+        HighlightRange(StartLine, StartColumn, Line, Column)
     End Sub
     Public Function CursorPosition() As TextPosition
         Return New TextPosition(m_Cursor)
