@@ -1019,19 +1019,19 @@ Partial Public Class CodeBox
     ''' clicking past the end selects the line end.
     ''' </summary>
     Private Function PixelToPosition(ByVal PixelX As Integer, ByVal PixelY As Integer) As TextPosition
-        Dim k As TextPosition
+        Dim Pos As TextPosition
 
-        k.Column = m_ColumnStart + Int(PixelX / m_CharWidth)
-        k.Line = m_LineStart + Int(PixelY / m_CharHeight)
+        Pos.Column = m_ColumnStart + Int(PixelX / m_CharWidth)
+        Pos.Line = m_LineStart + Int(PixelY / m_CharHeight)
 
-        If k.Line > (m_Lines.Count - 1) Then
-            k.Line = (m_Lines.Count - 1)
+        If Pos.Line > (m_Lines.Count - 1) Then
+            Pos.Line = (m_Lines.Count - 1)
         End If
-        If k.Column > m_Lines(k.Line).Length Then
-            k.Column = m_Lines(k.Line).Length
+        If Pos.Column > m_Lines(Pos.Line).Length Then
+            Pos.Column = m_Lines(Pos.Line).Length
         End If
 
-        Return k
+        Return Pos
     End Function
     ''' <summary>
     ''' This returns -1 below the last line, so bookmark clicks there are ignored.
@@ -1219,13 +1219,13 @@ Partial Public Class CodeBox
         End If
     End Sub
     ''' <summary>
-    ''' Icons are centred in the strip horizontally at i and vertically at y within each row, and
+    ''' Icons are centred in the strip horizontally at x and vertically at y within each row, and
     ''' their half-size is a quarter of the row height. For example, a row height of 16 gives 9
     ''' one-pixel rows from y-4 to y+4.
     ''' </summary>
     Private Sub DrawBookmarks(ByVal g As Graphics)
         If Not m_BookmarkFormat = BookmarkFormatting.None Then
-            Dim xi As Integer, i As Integer, Offset As Integer
+            Dim HalfSize As Integer, x As Integer, Offset As Integer
             Dim y As Integer, yoff As Integer, w As Integer
             Dim points(4) As Point
             Dim Pen As Pen
@@ -1238,8 +1238,8 @@ Partial Public Class CodeBox
             End With
 
             Offset = m_CharHeight
-            i = CInt((picBookmarks.Width / 2) - 1)
-            xi = CInt(m_CharHeight / 4)
+            x = CInt((picBookmarks.Width / 2) - 1)
+            HalfSize = CInt(m_CharHeight / 4)
             y = CInt(m_CharHeight / 2)
             Line = m_LineStart
 
@@ -1248,20 +1248,20 @@ Partial Public Class CodeBox
                 If Not m_Lines.Item(Line).Bookmark = 0 Then
                     Select Case m_BookmarkFormat
                         Case BookmarkFormatting.Wedge
-                            For yoff = -1 * xi To xi
+                            For yoff = -1 * HalfSize To HalfSize
                                 ' The right edge moves in by |yoff|, drawing a right-pointing
                                 ' triangle.
-                                g.DrawLine(Pen, i - xi, y + yoff, i + xi - Math.Abs(yoff), y + yoff)
+                                g.DrawLine(Pen, x - HalfSize, y + yoff, x + HalfSize - Math.Abs(yoff), y + yoff)
                             Next
 
                         Case BookmarkFormatting.Diamond
-                            For yoff = -1 * xi To xi
+                            For yoff = -1 * HalfSize To HalfSize
                                 ' Both edges move in by |yoff|, drawing a diamond.
-                                g.DrawLine(Pen, i - xi + Math.Abs(yoff), y + yoff, i + xi - Math.Abs(yoff) + 1, y + yoff)
+                                g.DrawLine(Pen, x - HalfSize + Math.Abs(yoff), y + yoff, x + HalfSize - Math.Abs(yoff) + 1, y + yoff)
                             Next
                         Case BookmarkFormatting.Square
-                            For yoff = -1 * xi To xi
-                                g.DrawLine(Pen, i - xi, y + yoff, i + xi, y + yoff)
+                            For yoff = -1 * HalfSize To HalfSize
+                                g.DrawLine(Pen, x - HalfSize, y + yoff, x + HalfSize, y + yoff)
                             Next
                     End Select
                 End If
@@ -1414,7 +1414,7 @@ Partial Public Class CodeBox
     ''' </summary>
     Private Sub AlignControls()
         'Aligns all controls based on properties
-        Dim i As Integer = 0
+        Dim x As Integer = 0
 
         picLineNumbers.SuspendLayout()
         picText.SuspendLayout()
@@ -1439,7 +1439,7 @@ Partial Public Class CodeBox
                 .Visible = True
             End With
 
-            i = picLineNumbers.Right
+            x = picLineNumbers.Right
         Else
             picLineNumbers.Visible = False
 
@@ -1447,11 +1447,11 @@ Partial Public Class CodeBox
         If Not m_BookmarkFormat = BookmarkFormatting.None Then
             With picBookmarks
                 .Top = 0
-                .Left = i
+                .Left = x
                 .Height = (DisplayRectangle.Height - 18)
                 .Width = m_CharHeight + 4 + 1
                 .Visible = True
-                i = .Right
+                x = .Right
             End With
 
         Else
@@ -1460,9 +1460,9 @@ Partial Public Class CodeBox
 
         With picText
             .Top = 0
-            .Left = i
+            .Left = x
             .Height = (DisplayRectangle.Height - 18)
-            .Width = (DisplayRectangle.Right - i) - 18
+            .Width = (DisplayRectangle.Right - x) - 18
         End With
 
         With hsText
@@ -1576,16 +1576,16 @@ Partial Public Class CodeBox
         If IsValidPos(Pos) Then
             DoInsert = New EditAction(EditType.Insert)
 
-            Dim EndLine As Integer, astr() As String, astr2 As String
+            Dim EndLine As Integer, Pieces() As String, Tail As String
             Dim i As Integer
 
             ' Pieces are split on CR only, and CleanLine strips LF. CRLF and lone CR both break
             ' lines, while a lone LF is simply removed.
-            astr = SplitLinesClean(Text)
-            If astr.Length = 1 Then
-                m_Lines(Pos.Line) = m_Lines(Pos.Line).Insert(Pos.Column, astr(0))
+            Pieces = SplitLinesClean(Text)
+            If Pieces.Length = 1 Then
+                m_Lines(Pos.Line) = m_Lines(Pos.Line).Insert(Pos.Column, Pieces(0))
                 With DoInsert
-                    .NewRange = New TextRange(Pos, New TextPosition(Pos.Line, Pos.Column + astr(0).Length))
+                    .NewRange = New TextRange(Pos, New TextPosition(Pos.Line, Pos.Column + Pieces(0).Length))
                     .NewText = GetTextFromRange(.NewRange)
                     .OldRange = New TextRange(Pos, Pos)
                 End With
@@ -1593,21 +1593,21 @@ Partial Public Class CodeBox
                 ' This branch handles multi-line insertion. The text after the insertion point is
                 ' saved, the first piece is joined to the head, the middle pieces become new
                 ' lines, and the saved tail is appended to the last new line.
-                astr2 = m_Lines(Pos.Line).Substring(Pos.Column)
-                m_Lines(Pos.Line) = m_Lines(Pos.Line).Substring(0, Pos.Column) & astr(0)
-                For i = 1 To astr.Length - 1
-                    m_Lines.Insert(Pos.Line + i, astr(i))
+                Tail = m_Lines(Pos.Line).Substring(Pos.Column)
+                m_Lines(Pos.Line) = m_Lines(Pos.Line).Substring(0, Pos.Column) & Pieces(0)
+                For i = 1 To Pieces.Length - 1
+                    m_Lines.Insert(Pos.Line + i, Pieces(i))
                 Next
-                EndLine = Pos.Line + astr.Length - 1
+                EndLine = Pos.Line + Pieces.Length - 1
                 With m_Lines
-                    .Text(EndLine) &= astr2
+                    .Text(EndLine) &= Tail
                 End With
 
                 With DoInsert
                     ' The end column is the length of the last piece, because the saved tail
                     ' follows it. For example, inserting "X" vbCrLf "Y" into "abcd" at column 2
                     ' gives "abX" / "Ycd" and NewRange (0,2)-(1,1).
-                    .NewRange = New TextRange(Pos, New TextPosition(EndLine, astr(astr.Length - 1).Length))
+                    .NewRange = New TextRange(Pos, New TextPosition(EndLine, Pieces(Pieces.Length - 1).Length))
                     .NewText = GetTextFromRange(.NewRange)
                     .OldRange = New TextRange(Pos, Pos)
                 End With
@@ -1720,51 +1720,51 @@ Partial Public Class CodeBox
 
     Private Sub EditDelete()
         If m_Selection.IsValid Then
-            Dim Sel As EditAction = DoDelete(m_Selection)
-            If Not Sel.Type = EditType.None Then
-                AddUndo(Sel)
-                m_Cursor = Sel.NewPosition
+            Dim Edit As EditAction = DoDelete(m_Selection)
+            If Not Edit.Type = EditType.None Then
+                AddUndo(Edit)
+                m_Cursor = Edit.NewPosition
             End If
             m_Selection.Clear()
         Else
             ' With no selection, one character after the cursor is deleted. At the end of a line
             ' the range wraps to the next line, so Delete joins the lines. At the end of the last
             ' line the range is empty.
-            Dim Sel As EditAction = DoDelete(New TextRange(m_Cursor, OffsetPosition(m_Cursor, 0, 1)))
-            If Not Sel.Type = EditType.None Then
-                AddUndo(Sel)
-                m_Cursor = Sel.NewPosition
+            Dim Edit As EditAction = DoDelete(New TextRange(m_Cursor, OffsetPosition(m_Cursor, 0, 1)))
+            If Not Edit.Type = EditType.None Then
+                AddUndo(Edit)
+                m_Cursor = Edit.NewPosition
             End If
         End If
     End Sub
     Private Sub EditIndent()
-        Dim Sel As EditAction
+        Dim Edit As EditAction
 
         If m_Selection.IsValid Then
-            Sel = DoIndent(m_Selection.FirstPos.Line, m_Selection.LastPos.Line)
+            Edit = DoIndent(m_Selection.FirstPos.Line, m_Selection.LastPos.Line)
         Else
-            Sel = DoIndent(m_Cursor.Line, m_Cursor.Line)
+            Edit = DoIndent(m_Cursor.Line, m_Cursor.Line)
         End If
 
-        If Not Sel.Type = EditType.None Then
-            AddUndo(Sel)
-            m_Cursor = Sel.NewPosition
-            m_Selection = New TextRange(Sel.NewRange)
+        If Not Edit.Type = EditType.None Then
+            AddUndo(Edit)
+            m_Cursor = Edit.NewPosition
+            m_Selection = New TextRange(Edit.NewRange)
         End If
     End Sub
     Private Sub EditUnindent()
-        Dim Sel As EditAction
+        Dim Edit As EditAction
 
         If m_Selection.IsValid Then
-            Sel = DoUnindent(m_Selection.FirstPos.Line, m_Selection.LastPos.Line)
+            Edit = DoUnindent(m_Selection.FirstPos.Line, m_Selection.LastPos.Line)
         Else
-            Sel = DoUnindent(m_Cursor.Line, m_Cursor.Line)
+            Edit = DoUnindent(m_Cursor.Line, m_Cursor.Line)
         End If
 
-        If Not Sel.Type = EditType.None Then
-            AddUndo(Sel)
-            m_Cursor = Sel.NewPosition
-            m_Selection = New TextRange(Sel.NewRange)
+        If Not Edit.Type = EditType.None Then
+            AddUndo(Edit)
+            m_Cursor = Edit.NewPosition
+            m_Selection = New TextRange(Edit.NewRange)
         End If
     End Sub
     ''' <summary>
@@ -1783,12 +1783,12 @@ Partial Public Class CodeBox
     Private Function EditInsertPos(ByRef Text As String, ByVal Pos As TextPosition) As TextPosition
         'Inserts a string of text into the document at a given position. 
         'AddUndo is called, new cursor position is returned
-        Dim Sel As New EditAction
+        Dim Edit As EditAction
 
-        Sel = DoInsert(Text, Pos)
-        If Not Sel.Type = EditType.None Then
-            AddUndo(Sel)
-            Return New TextPosition(Sel.NewPosition)
+        Edit = DoInsert(Text, Pos)
+        If Not Edit.Type = EditType.None Then
+            AddUndo(Edit)
+            Return Edit.NewPosition
         Else
             Return Pos
         End If
@@ -1826,18 +1826,18 @@ Partial Public Class CodeBox
 
     End Function
     Private Sub EditTyped(ByVal Ch As Char)
-        Dim Sel As EditAction
+        Dim Edit As EditAction
         If IsValidRange(m_Selection) Then
             EditInsert(Ch)
         Else
-            Sel = DoInsert(Ch, m_Cursor)
-            If Not Sel.Type = EditType.None Then
+            Edit = DoInsert(Ch, m_Cursor)
+            If Not Edit.Type = EditType.None Then
                 ' The edit is relabelled from Insert so that consecutive keystrokes merge into one
                 ' undo step. Typing over a selection goes through EditInsert instead and does not
                 ' merge.
-                Sel.Type = EditType.Typed
-                AddUndo(Sel)
-                m_Cursor = Sel.NewPosition
+                Edit.Type = EditType.Typed
+                AddUndo(Edit)
+                m_Cursor = Edit.NewPosition
             End If
         End If
     End Sub
@@ -1929,13 +1929,13 @@ Partial Public Class CodeBox
         MyBase.OnKeyPress(e)
     End Sub
     Protected Overloads Overrides Sub OnKeyDown(ByVal e As System.Windows.Forms.KeyEventArgs)
-        Dim Behavior As Boolean = HandleKeyDown(e.Control, e.Shift, e.KeyCode)
+        Dim Handled As Boolean = HandleKeyDown(e.Control, e.Shift, e.KeyCode)
         ' The host sees every Ctrl combination except the Ctrl key alone, whether or not
         ' HandleKeyDown handled it.
         If (e.Control And Not e.KeyCode = Windows.Forms.Keys.ControlKey) Then
             RaiseEvent ControlKeyPress(Me, e.KeyCode)
         End If
-        If Not Behavior Then
+        If Not Handled Then
             MyBase.OnKeyDown(e)
         End If
     End Sub
@@ -2176,10 +2176,10 @@ Partial Public Class CodeBox
     Private Sub EditBackspace()
         'Deletes text before the cursor
         If IsValidRange(m_Selection) Then
-            Dim Sel As EditAction = DoDelete(m_Selection)
-            If Not Sel.Type = EditType.None Then
-                AddUndo(Sel)
-                m_Cursor = Sel.NewPosition
+            Dim Edit As EditAction = DoDelete(m_Selection)
+            If Not Edit.Type = EditType.None Then
+                AddUndo(Edit)
+                m_Cursor = Edit.NewPosition
                 m_Selection.Clear()
             End If
         Else
@@ -2399,13 +2399,13 @@ Partial Public Class CodeBox
     ''' </summary>
     Private Sub EditUndo()
 
-        Dim Sel As EditAction
+        Dim Edit As EditAction
         If m_UndoList.Count >= 1 Then
-            Sel = m_UndoList.Pop
-            DoDelete(Sel.NewRange)
-            DoInsert(Sel.OldText, Sel.OldRange.FirstPos)
-            m_Cursor = Sel.OldPosition
-            m_RedoList.Add(Sel)
+            Edit = m_UndoList.Pop
+            DoDelete(Edit.NewRange)
+            DoInsert(Edit.OldText, Edit.OldRange.FirstPos)
+            m_Cursor = Edit.OldPosition
+            m_RedoList.Add(Edit)
         End If
 
     End Sub
@@ -2415,13 +2415,13 @@ Partial Public Class CodeBox
     ''' </summary>
     Private Sub EditRedo()
 
-        Dim Sel As EditAction
+        Dim Edit As EditAction
         If m_RedoList.Count >= 1 Then
-            Sel = m_RedoList.Pop
-            DoDelete(Sel.OldRange)
-            DoInsert(Sel.NewText, Sel.NewRange.FirstPos)
-            m_Cursor = Sel.NewPosition
-            m_UndoList.Add(Sel)
+            Edit = m_RedoList.Pop
+            DoDelete(Edit.OldRange)
+            DoInsert(Edit.NewText, Edit.NewRange.FirstPos)
+            m_Cursor = Edit.NewPosition
+            m_UndoList.Add(Edit)
         End If
 
     End Sub
@@ -2735,7 +2735,7 @@ Partial Public Class CodeBox
             For i = 0 To Value.Length - 1
                 Ch = Value.Chars(i)
                 Select Case Ch
-                    Case Chr(9)
+                    Case ControlChars.Tab
                         Pad = NextTabPadding(Col)
                         s &= Space(Pad)
                         Col += Pad
@@ -3205,25 +3205,24 @@ Partial Public Class CodeBox
     ''' line, a length of 4 ends at (1,0).
     ''' </summary>
     Public Sub HighlightText(ByVal StartLine As Integer, ByVal StartColumn As Integer, ByVal Length As Integer, Optional ByVal CharsPerNewline As Short = 2)
-        Dim n As Integer = Length
-        Dim i As Integer
-        Dim j As Integer = StartLine
-        i = StartColumn
-        Do While n >= 1
-            If i >= m_Lines(j).Length Then
-                i = 0
-                j += 1
-                n -= CharsPerNewline
+        Dim Remaining As Integer = Length
+        Dim Column As Integer
+        Dim Line As Integer = StartLine
+        Column = StartColumn
+        Do While Remaining >= 1
+            If Column >= m_Lines(Line).Length Then
+                Column = 0
+                Line += 1
+                Remaining -= CharsPerNewline
             Else
-                i += 1
-                n -= 1
+                Column += 1
+                Remaining -= 1
             End If
         Loop
-        HighlightRange(StartLine, StartColumn, j, i)
+        HighlightRange(StartLine, StartColumn, Line, Column)
     End Sub
     Public Function CursorPosition() As TextPosition
-        Dim obj As New TextPosition(m_Cursor)
-        Return obj
+        Return New TextPosition(m_Cursor)
     End Function
     Public Sub ClearHighlight()
         m_Highlight.Clear()
@@ -3263,7 +3262,7 @@ Partial Public Class CodeBox
         For i = 0 To Text.Length - 1
             Ch = Text.Chars(i)
             Select Case Ch
-                Case Chr(9)
+                Case ControlChars.Tab
                     Len = NextTabPadding(Column)
                     Column += Len
                     s.Append(Space(Len))
