@@ -91,7 +91,7 @@ Public Class WindowGroupInfo
 
         With tblNesting
             Dim ri As Integer
-            Dim gb2 As GroupBuild
+            Dim nestedGroup As GroupBuild
             Dim r As CodeTable.Row
 
             .BeginPopulate()
@@ -99,11 +99,11 @@ Public Class WindowGroupInfo
 
             For ri = 0 To groupBuild.Nesting.Count - 1
                 ' Nesting holds indexes into BuildTables.Group. Each row's Tag keeps that group.
-                gb2 = BuildTables.Group(groupBuild.Nesting(ri))
+                nestedGroup = BuildTables.Group(groupBuild.Nesting(ri))
                 r = New CodeTable.Row( _
-                    gb2.TableIndex, _
-                    gb2.Name)
-                r.Tag = gb2
+                    nestedGroup.TableIndex, _
+                    nestedGroup.Name)
+                r.Tag = nestedGroup
                 .Rows.Add(r)
             Next
             .EndPopulate()
