@@ -48,8 +48,8 @@ Public Class WindowGroupInfo
 #Region "Properties"
 
     Private Sub LoadProperties()
-        Dim enterText As String = ""
-        Dim exitText As String = ""
+        Dim advanceName As String = ""
+        Dim endingName As String = ""
 
         Dim startName As String = ""
         Dim endName As String = ""
@@ -67,15 +67,15 @@ Public Class WindowGroupInfo
             If groupBuild.End Is Nothing = False Then
                 endName = groupBuild.End.Name()
             End If
-            enterText = groupBuild.AdvanceName()
-            exitText = groupBuild.EndingName()
+            advanceName = groupBuild.AdvanceName()
+            endingName = groupBuild.EndingName()
 
             .Add("Table Index", groupBuild.TableIndex)
             .Add("Container", groupBuild.Container.Name)
             .Add("Start", startName)
             .Add("End", endName)
-            .Add("Advance", enterText)
-            .Add("Ending", exitText)
+            .Add("Advance", advanceName)
+            .Add("Ending", endingName)
             .Add("Nesting", groupBuild.NestingNames)
             .EndPopulate()
         End With
