@@ -48,11 +48,11 @@ Partial Class WindowFind
     End Sub
 
     Private Sub btnBookmark_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBookmark.Click
-        Dim l_Count As Integer = 0
+        Dim Count As Integer = 0
 
-        l_Count = m_Target.FindBookmarkAll(txtFind.Text, chkCaseSensitive.Checked)
+        Count = m_Target.FindBookmarkAll(txtFind.Text, chkCaseSensitive.Checked)
 
-        lblMessage.Text = l_Count & " occurrence(s) were bookmarked"
+        lblMessage.Text = Count & " occurrence(s) were bookmarked"
     End Sub
 
     Private Sub Label2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblMessage.Click
