@@ -49,20 +49,20 @@ Partial Public Class WindowMain
     ''' This is the IUpdateForm member, so it must stay Public with this signature.
     ''' </summary>
     Public Sub UpdateWindowTitle() Implements BuilderUI.IUpdateForm.UpdateWindowTitle
-        Dim nopath As String
+        Dim ShownName As String
         ' VB's = operator treats a Nothing string as equal to "", so an unset file name also shows
         ' "(Untitled)". Option Compare Text makes this comparison case-insensitive.
         If BuilderUI.GrammarFileName = "" Then
-            nopath = "(Untitled)"
+            ShownName = "(Untitled)"
         Else
-            nopath = FileUtility.GetFileName(BuilderUI.GrammarFileName)
+            ShownName = FileUtility.GetFileName(BuilderUI.GrammarFileName)
         End If
 
         ' IIf always evaluates both branches. That is harmless here because both are literals, but
         ' a call with side effects must not go in either branch. Both the name and the modified
         ' state are read on every call, so the title never shows one stale. Example: an unsaved
         ' untitled grammar gives the app title, then " - (Untitled) (Modified)".
-        Text = BuilderApp.AppNameVersionTitle() & " - " & nopath & _
+        Text = BuilderApp.AppNameVersionTitle() & " - " & ShownName & _
             IIf(BuilderUI.GrammarModified, " (Modified)", "")
     End Sub
 
