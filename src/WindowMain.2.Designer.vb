@@ -10,7 +10,7 @@ Partial Class WindowMain
     Friend WithEvents menuFileSave As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents menuFileSaveAs As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents menuFileSep2 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents menuFileExport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuFileImportYACC As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents menuFileSep3 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents menuFilePrint As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents menuFilePageSetup As System.Windows.Forms.ToolStripMenuItem

@@ -27,7 +27,7 @@ Partial Public Class WindowMain
         Me.menuFileSave = New System.Windows.Forms.ToolStripMenuItem
         Me.menuFileSaveAs = New System.Windows.Forms.ToolStripMenuItem
         Me.menuFileSep2 = New System.Windows.Forms.ToolStripSeparator
-        Me.menuFileExport = New System.Windows.Forms.ToolStripMenuItem
+        Me.menuFileImportYACC = New System.Windows.Forms.ToolStripMenuItem
         Me.menuFileSep3 = New System.Windows.Forms.ToolStripSeparator
         Me.menuFilePrint = New System.Windows.Forms.ToolStripMenuItem
         Me.menuFilePageSetup = New System.Windows.Forms.ToolStripMenuItem
@@ -254,7 +254,7 @@ Partial Public Class WindowMain
         '
         'menuFile
         '
-        Me.menuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.menuFileNew, Me.menuFileNewWizard, Me.menuFileSep1, Me.menuFileOpen, Me.menuFileOpenRecent, Me.menuFileSave, Me.menuFileSaveAs, Me.menuFileSep2, Me.menuFileExport, Me.menuFileSep3, Me.menuFilePrint, Me.menuFilePageSetup, Me.menuFileSep4, Me.menuFileExit})
+        Me.menuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.menuFileNew, Me.menuFileNewWizard, Me.menuFileSep1, Me.menuFileOpen, Me.menuFileOpenRecent, Me.menuFileSave, Me.menuFileSaveAs, Me.menuFileSep2, Me.menuFileImportYACC, Me.menuFileSep3, Me.menuFilePrint, Me.menuFilePageSetup, Me.menuFileSep4, Me.menuFileExit})
         Me.menuFile.Name = "menuFile"
         Me.menuFile.Size = New System.Drawing.Size(37, 20)
         Me.menuFile.Text = "&File"
@@ -349,11 +349,11 @@ Partial Public Class WindowMain
         Me.menuFileSep2.Name = "menuFileSep2"
         Me.menuFileSep2.Size = New System.Drawing.Size(252, 6)
         '
-        'menuFileExport
+        'menuFileImportYACC
         '
-        Me.menuFileExport.Name = "menuFileExport"
-        Me.menuFileExport.Size = New System.Drawing.Size(255, 22)
-        Me.menuFileExport.Text = "Import a YACC / Bison Grammar..."
+        Me.menuFileImportYACC.Name = "menuFileImportYACC"
+        Me.menuFileImportYACC.Size = New System.Drawing.Size(255, 22)
+        Me.menuFileImportYACC.Text = "Import a YACC / Bison Grammar..."
         '
         'menuFileSep3
         '

@@ -208,7 +208,7 @@ Partial Public Class WindowMain
     ''' <summary>
     ''' File > Import a YACC / Bison Grammar: the chosen .y file's tokens and rules as a new grammar.
     ''' </summary>
-    Private Sub menuFileExport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuFileExport.Click
+    Private Sub menuFileImportYACC_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuFileImportYACC.Click
         If Not ConfirmDiscardGrammar() Then Return
         Using Dialog As New OpenFileDialog
             Dialog.Title = "Import a YACC / Bison Grammar"
