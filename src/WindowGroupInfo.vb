@@ -48,8 +48,8 @@ Public Class WindowGroupInfo
 #Region "Properties"
 
     Private Sub LoadProperties()
-        Dim enterText As String = ""
-        Dim exitText As String = ""
+        Dim advanceName As String = ""
+        Dim endingName As String = ""
 
         Dim startName As String = ""
         Dim endName As String = ""
@@ -67,15 +67,15 @@ Public Class WindowGroupInfo
             If groupBuild.End Is Nothing = False Then
                 endName = groupBuild.End.Name()
             End If
-            enterText = groupBuild.AdvanceName()
-            exitText = groupBuild.EndingName()
+            advanceName = groupBuild.AdvanceName()
+            endingName = groupBuild.EndingName()
 
             .Add("Table Index", groupBuild.TableIndex)
             .Add("Container", groupBuild.Container.Name)
             .Add("Start", startName)
             .Add("End", endName)
-            .Add("Advance", enterText)
-            .Add("Ending", exitText)
+            .Add("Advance", advanceName)
+            .Add("Ending", endingName)
             .Add("Nesting", groupBuild.NestingNames)
             .EndPopulate()
         End With
@@ -91,7 +91,7 @@ Public Class WindowGroupInfo
 
         With tblNesting
             Dim ri As Integer
-            Dim gb2 As GroupBuild
+            Dim nestedGroup As GroupBuild
             Dim r As CodeTable.Row
 
             .BeginPopulate()
@@ -99,11 +99,11 @@ Public Class WindowGroupInfo
 
             For ri = 0 To groupBuild.Nesting.Count - 1
                 ' Nesting holds indexes into BuildTables.Group. Each row's Tag keeps that group.
-                gb2 = BuildTables.Group(groupBuild.Nesting(ri))
+                nestedGroup = BuildTables.Group(groupBuild.Nesting(ri))
                 r = New CodeTable.Row( _
-                    gb2.TableIndex, _
-                    gb2.Name)
-                r.Tag = gb2
+                    nestedGroup.TableIndex, _
+                    nestedGroup.Name)
+                r.Tag = nestedGroup
                 .Rows.Add(r)
             Next
             .EndPopulate()
